@@ -1,0 +1,4 @@
+Partial Public Class MileTra
+    Inherits System.Windows.Forms.Form
+
+End Class
