@@ -8,24 +8,24 @@ Imports System.Runtime.InteropServices
 Partial Public Class MileTra
     Inherits System.Windows.Forms.Form
 
-    Dim ncsdheaderfile As String = "ncsdheader.bin"
-    Dim ncchheaderfile = "ncchheader.bin"
-    Dim exheaderfile = "exheader.bin"
-    Dim exefsheaderfile As String = "exefsheader.bin"
-    Dim exefsfolder As String = "exefs"
-    Dim romfsfolder As String = "romfs"
-    Dim exefsfile As String = "exefs.bin"
-    Dim romfsfile As String = "romfs.bin"
-    Dim logofile = "logo.bcma.lz"
-    Dim plainfile = "plain.bin"
-    Dim partition0 As String = "game.cxi"
-    Dim partition1 As String = "manual.cfa"
-    Dim partition2 As String = "dlpchild.cfa"
-    Dim partition3 As String = "3.cfa"
-    Dim partition4 As String = "4.cfa"
-    Dim partition5 As String = "5.cfa"
-    Dim partition6 As String = "New3DSUpdate.cfa"
-    Dim partition7 As String = "Old3DSUpdate.cfa"
+    Friend ncsdheaderfile As String = "ncsdheader.bin"
+    Friend ncchheaderfile = "ncchheader.bin"
+    Friend exheaderfile = "exheader.bin"
+    Friend exefsheaderfile As String = "exefsheader.bin"
+    Friend exefsfolder As String = "exefs"
+    Friend romfsfolder As String = "romfs"
+    Friend exefsfile As String = "exefs.bin"
+    Friend romfsfile As String = "romfs.bin"
+    Friend logofile = "logo.bcma.lz"
+    Friend plainfile = "plain.bin"
+    Friend partition0 As String = "game.cxi"
+    Friend partition1 As String = "manual.cfa"
+    Friend partition2 As String = "dlpchild.cfa"
+    Friend partition3 As String = "3.cfa"
+    Friend partition4 As String = "4.cfa"
+    Friend partition5 As String = "5.cfa"
+    Friend partition6 As String = "New3DSUpdate.cfa"
+    Friend partition7 As String = "Old3DSUpdate.cfa"
     ''' <summary>
     ''' These flags start False and are set in Load when the tool sits next to the program.
     ''' </summary>
@@ -392,6 +392,11 @@ Partial Public Class MileTra
                 ' order makerom receives the content.
                 command = command & " -content " & item
             Next
+            ' The version boxes are optional; only the filled ones reach makerom.
+            If Not String.IsNullOrEmpty(versionctextbox.Text) Then command = command & " -ver " & versionctextbox.Text
+            If Not String.IsNullOrEmpty(TextBox9.Text) Then command = command & " -major " & TextBox9.Text
+            If Not String.IsNullOrEmpty(TextBox10.Text) Then command = command & " -minor " & TextBox10.Text
+            If Not String.IsNullOrEmpty(TextBox11.Text) Then command = command & " -micro " & TextBox11.Text
 
         End With
 
@@ -427,13 +432,9 @@ Partial Public Class MileTra
 
                                   End Try
                                   myProcess.WaitForExit()
-                                  Dim setlabel As Action =
-                                      Sub()
-                                          Label2.Text = "current task: idle"
-                                      End Sub
-                                  ' The task runs off the UI thread, so the label is changed
-                                  ' through Invoke.
-                                  Label2.Invoke(setlabel)
+                                  ' The task runs off the UI thread, so the form is told the
+                                  ' result through Invoke.
+                                  EndJob(n, "Cia rebuilt!")
                               End Sub)
 
         task1.Start()

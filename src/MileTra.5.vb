@@ -261,11 +261,10 @@ Partial Public Class MileTra
         If logoutpute3ds.Checked = False Then
             LogWindow.Hide()
         End If
-        Dim FilePathS As String
         If UseExternalPathNCCH = True Then
-            FilePathS = Application.StartupPath + "\3dstool.exe"
+            ThreeDscommand = Application.StartupPath + "\3dstool.exe"
         Else
-            FilePathS = Application.UserAppDataPath + "\3dstool.exe"
+            ThreeDscommand = Application.UserAppDataPath + "\3dstool.exe"
         End If
         ' Extraction runs on a worker task, so this handler returns at once. The form disabled
         ' above is not re-enabled here.
@@ -492,11 +491,10 @@ Partial Public Class MileTra
         Else
             LogWindow.Hide()
         End If
-        Dim FilePathS As String
         If UseExternalPathNCCH = True Then
-            FilePathS = Application.StartupPath + "\3dstool.exe"
+            ThreeDscommand = Application.StartupPath + "\3dstool.exe"
         Else
-            FilePathS = Application.UserAppDataPath + "\3dstool.exe"
+            ThreeDscommand = Application.UserAppDataPath + "\3dstool.exe"
         End If
         ' Partitions are emitted in the order they were added. For example, entries "game.cxi-0"
         ' and "manual.cfa-1" give: -cvtf cci "out.3ds" --header "<header>" --not-pad -0 game.cxi

@@ -139,9 +139,9 @@ Partial Public Class MileTra
             exheaderr.Text = "Exheader (not found)"
             inter = 1
         End If
-        ' A value containing a colon is taken as a full path; otherwise it is relative to
-        ' TextBox5. So "exefs" with TextBox5 = "D:\game" checks "D:\game\exefs".
-        If TextBox4.Text.Contains(":") = False Then
+        ' A rooted value is taken as a full path; otherwise it is relative to TextBox5. So "exefs"
+        ' with TextBox5 = "D:\game" checks "D:\game\exefs".
+        If Path.IsPathRooted(TextBox4.Text) = False Then
             If Directory.Exists(TextBox5.Text & "\" + TextBox4.Text) Then
                 'set ncchexefs
                 exefsr.Enabled = True
@@ -171,9 +171,9 @@ Partial Public Class MileTra
                 inter = 1
             End If
         End If
-        ' Same rule as the exefs box: a colon means a full path, otherwise the name is relative to
-        ' TextBox5.
-        If TextBox3.Text.Contains(":") = False Then
+        ' Same rule as the exefs box: a rooted path is a full path, otherwise the name is relative
+        ' to TextBox5.
+        If Path.IsPathRooted(TextBox3.Text) = False Then
 
             If Directory.Exists(TextBox5.Text & "\" + TextBox3.Text) Then
                 'set ncchromfs

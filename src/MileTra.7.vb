@@ -26,29 +26,6 @@ Partial Public Class MileTra
         End Try
     End Sub
 
-    'Required by the Windows Form Designer
-    Private components As System.ComponentModel.IContainer
-
-    Friend WithEvents OpenDialog As OpenFileDialog
-    Friend WithEvents FolderBrowserDialog1 As FolderBrowserDialog
-    Friend WithEvents SaveDialog As SaveFileDialog
-    Friend WithEvents Main As TabControl
-    Friend WithEvents TextBox25 As TextBox
-    Friend WithEvents logoutputxci As CheckBox
-    Friend WithEvents TextBox28 As TextBox
-    Friend WithEvents TextBox27 As TextBox
-    Friend WithEvents TextBox29 As TextBox
-    Friend WithEvents ImportKeys As Button
-    Friend WithEvents Logoutputmswitch As CheckBox
-    Friend WithEvents attempttk As CheckBox
-    Friend WithEvents DebugPaste As Button
-
-    ''' <summary>
-    ''' Every operation rebuilds this shared field before launching the tool. The form stays
-    ''' disabled while a tool runs, which keeps other handlers from rewriting it before a background
-    ''' task reads it.
-    ''' </summary>
-    Dim command As String
 #Region "ExtractXCI"
     Private Sub Button51_Click(sender As Object, e As EventArgs) Handles Button51.Click
         FolderBrowserDialog1.Description = "Select the folder where you want to extract the files to."
@@ -56,8 +33,6 @@ Partial Public Class MileTra
             TextBox25.Text = FolderBrowserDialog1.SelectedPath
         End If
     End Sub
-    Dim UseExternalPathCia
-    Dim UseExternalPathNSP
     Private Sub Xciextract_Click(sender As Object, e As EventArgs) Handles Xciextract.Click
         If String.IsNullOrEmpty(TextBox27.Text) Then
             MsgBox("Path cannot be empty!", MsgBoxStyle.Exclamation)
@@ -137,7 +112,7 @@ Partial Public Class MileTra
                                  ' the tool never blocks on a full output pipe. Splitting on line
                                  ' feed alone leaves a carriage return at the end of each line.
                                  For Each line As String In proc1.StandardOutput.ReadToEnd.Split(Chr(10))
-                                     LogWindow.LogAdd(line & NewLine)
+                                     Invoke(Sub() LogWindow.LogAdd(line & NewLine))
                                      ' Either of these markers in the output is reported to the
                                      ' user as "Not a switch file."
                                      If line.Contains("hactool (c) SciresM.") Then
@@ -150,13 +125,13 @@ Partial Public Class MileTra
                                      ' logged and then cleared again; the log ends up empty after
                                      ' any recognised failure.
                                      If Not String.IsNullOrEmpty(Errors) Then
-                                         LogWindow.Clear()
+                                         Invoke(Sub() LogWindow.Clear())
                                      End If
                                  Next
                              Catch
                              End Try
                              If Not String.IsNullOrEmpty(Errors) Then
-                                 LogWindow.Clear()
+                                 Invoke(Sub() LogWindow.Clear())
                              End If
                              Try
                                  proc1.WaitForExit()
@@ -166,12 +141,12 @@ Partial Public Class MileTra
                                  Return
                              End Try
                              If Not String.IsNullOrEmpty(Errors) Then
-                                 LogWindow.Clear()
+                                 Invoke(Sub() LogWindow.Clear())
                                  MsgBox(Errors, MsgBoxStyle.Critical)
-                                 Me.Enabled = True
+                                 Invoke(Sub() Me.Enabled = True)
                                  Return
                              End If
-                             Me.Enabled = True
+                             Invoke(Sub() Me.Enabled = True)
                          End Sub)
             T.Start()
         End If
@@ -200,8 +175,8 @@ Partial Public Class MileTra
         ' MsgBoxStyle.OkCancel plus Question, and MsgBoxResult.Ok has the same value as the OK
         ' result, so MsgBox accepts them.
         If MsgBox("Do you want to import your switch keys file?", MessageBoxButtons.OKCancel + MessageBoxIcon.Question) = MsgBoxResult.Ok Then
-            If (OpenDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
-                TextBox27.Text = OpenDialog.FileName
+            If (OpenDialog.ShowDialog() <> System.Windows.Forms.DialogResult.OK) Then
+                Return
             End If
             ' Keys are stored as prod.keys in a .switch folder under the user profile; the folder
             ' is created only when it is missing.
@@ -523,7 +498,7 @@ Partial Public Class MileTra
     ''' <summary>
     ''' Unchecking re-enables TextBox29; checking does not disable it here.
     ''' </summary>
-    Private Sub Attempttk_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub Attempttk_CheckedChanged(sender As Object, e As EventArgs) Handles attempttk.CheckedChanged
         If attempttk.Checked = False Then
             TextBox29.Enabled = True
         End If
@@ -620,7 +595,7 @@ Partial Public Class MileTra
                                      End Try
                                      Try
                                          For Each line As String In proc1.StandardOutput.ReadToEnd.Split(Chr(10))
-                                             LogWindow.LogAdd(line & NewLine)
+                                             Invoke(Sub() LogWindow.LogAdd(line & NewLine))
                                          Next
                                      Catch
                                      End Try
@@ -631,13 +606,10 @@ Partial Public Class MileTra
                                          Application.Exit()
                                          Return
                                      End Try
-                                     ' Invoke moves the log update onto the UI thread. The logged
-                                     ' text carries the next step's arguments, e.g.
-                                     ' -p"C:\games\grtguitmp\" -o"C:\games" for the example above.
-                                     Invoke(Sub()
-                                                LogWindow.Clear()
-                                                LogWindow.LogAdd("-p" & """" & filepath.DirectoryName & "\grtguitmp\" & """" & " -o" & """" & filepath.DirectoryName & """")
-                                            End Sub)
+                                     ' hacbuild then builds the XCI from the unpacked folder, e.g.
+                                     ' -p"C:\games\grtguitmp" -o"C:\games\a.xci". The folder has no
+                                     ' trailing backslash, which would escape its closing quote.
+                                     EndJob(ToolErrors(Application.UserAppDataPath & "\hacbuild.exe", "-p" & """" & filepath.DirectoryName & "\grtguitmp" & """" & " -o" & """" & SecondFilename & """", "", Nothing), "Converted the NSP to " & SecondFilename)
                                  End Sub)
                     T.Start()
                 End If

@@ -5,6 +5,12 @@ Partial Public Class MileTra
     ' This page of MileTra contains all of the variables
     Dim command As String
     ''' <summary>
+    ''' The progress bars' maximums before a job adjusts them, and the tool paths that the NCCH
+    ''' jobs run; the jobs' tasks read them once they start.
+    ''' </summary>
+    Dim progressmax, progress2max As Integer
+    Dim ThreeDscommand, command2 As String
+    ''' <summary>
     ''' This is Object, not Boolean, and starts as Nothing. A check on it before its first
     ''' assignment will not behave like a check on False.
     ''' </summary>

@@ -1,0 +1,230 @@
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' Starts MileTra as the program does (its application framework, on a thread of its own) and
+''' answers the message boxes, input boxes and file and folder dialogs that its jobs open from a
+''' script, recording the texts shown. Message boxes with an OK button alone are answered OK.
+''' </summary>
+Public NotInheritable Class Ui
+    Implements IDisposable
+
+    Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+    Private Shared ReadOnly DialogForm As Type = GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic)
+
+    Public ReadOnly Form As Global.MileTra.MileTra
+    ''' <summary>The texts of the message boxes and input boxes shown, in order.</summary>
+    Public ReadOnly Shown As New List(Of String)
+    ''' <summary>Dialogs that asked for an answer when the script had none left (they were cancelled).</summary>
+    Public ReadOnly Unanswered As New List(Of String)
+    Private ReadOnly answers As New Queue(Of String)
+    Private ReadOnly seen As New HashSet(Of Form)
+    Private ReadOnly open As New HashSet(Of Form)
+    Private stopping As Boolean
+
+    Public Sub New()
+        Dim appThread As New Thread(Sub() Call New Global.MileTra.My.MyApplication().Run(New String() {}))
+        appThread.SetApartmentState(ApartmentState.STA)
+        appThread.IsBackground = True
+        appThread.Start()
+        Dim poller As New Thread(AddressOf Poll) With {.IsBackground = True}
+        poller.Start()
+        Dim deadline = Date.Now.AddSeconds(60)
+        Do While Form Is Nothing
+            Form = FindForm(Of Global.MileTra.MileTra)()
+            If Date.Now > deadline Then Throw New TimeoutException("MileTra did not start")
+            Thread.Sleep(50)
+        Loop
+        WaitFor(Function() Form.IsHandleCreated AndAlso Form.Visible)
+    End Sub
+
+    Private Shared Function FindForm(Of T As Form)() As T
+        Try
+            Return Application.OpenForms.OfType(Of T)().FirstOrDefault()
+        Catch ex As InvalidOperationException
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Queues answers, taken in order by the dialogs that ask: "OK", "Cancel", "Yes" or "No" for a
+    ''' message box; the text for an input box; the path for a file or folder dialog; Nothing cancels
+    ''' an input box or a dialog.
+    ''' </summary>
+    Public Sub Answer(ParamArray values As String())
+        SyncLock answers
+            For Each v In values
+                answers.Enqueue(v)
+            Next
+        End SyncLock
+    End Sub
+
+    Private Function NextAnswer(what As String, ByRef value As String) As Boolean
+        SyncLock answers
+            If answers.Count = 0 Then
+                Unanswered.Add(what)
+                Return False
+            End If
+            value = answers.Dequeue()
+            Return True
+        End SyncLock
+    End Function
+
+    Private Sub Poll()
+        Do Until stopping
+            Thread.Sleep(40)
+            Dim forms As Form()
+            Try
+                forms = Application.OpenForms.Cast(Of Form)().ToArray()
+            Catch ex As Exception
+                Continue Do
+            End Try
+            For Each f In forms
+                If seen.Contains(f) OrElse Not f.IsHandleCreated OrElse Not f.Visible Then Continue For
+                If f.GetType().Name = "MessageBoxForm" OrElse f.GetType() Is GetType(Form) OrElse DialogForm.IsAssignableFrom(f.GetType()) Then
+                    seen.Add(f)
+                    SyncLock open
+                        open.Add(f)
+                    End SyncLock
+                    f.BeginInvoke(Sub() Reply(f))
+                End If
+            Next
+        Loop
+    End Sub
+
+    ''' <summary>Answers one dialog, on its own thread.</summary>
+    Private Sub Reply(f As Form)
+        Dim value As String = Nothing
+        If f.GetType().Name = "MessageBoxForm" Then
+            Dim text = CStr(f.GetType().GetField("msgbox_text", Hidden).GetValue(f))
+            SyncLock Shown
+                Shown.Add(text)
+            End SyncLock
+            Dim buttons = CType(f.GetType().GetField("msgbox_buttons", Hidden).GetValue(f), MessageBoxButtons)
+            If buttons = MessageBoxButtons.OK Then
+                f.DialogResult = DialogResult.OK
+            ElseIf NextAnswer(text, value) Then
+                f.DialogResult = CType([Enum].Parse(GetType(DialogResult), value), DialogResult)
+            Else
+                f.DialogResult = DialogResult.Cancel
+            End If
+        ElseIf f.GetType() Is GetType(Form) Then
+            ' An input box: a prompt label, a text box and OK and Cancel buttons.
+            Dim prompt = f.Controls.OfType(Of Label)().First().Text
+            SyncLock Shown
+                Shown.Add(prompt)
+            End SyncLock
+            If NextAnswer(prompt, value) AndAlso value IsNot Nothing Then
+                f.Controls.OfType(Of TextBox)().First().Text = value
+                f.DialogResult = DialogResult.OK
+            Else
+                f.DialogResult = DialogResult.Cancel
+            End If
+        Else
+            Dim owner = DialogForm.GetField("owner", Hidden).GetValue(f)
+            If NextAnswer(owner.GetType().Name, value) AndAlso value IsNot Nothing Then
+                If TypeOf owner Is FolderBrowserDialog Then
+                    CType(owner, FolderBrowserDialog).SelectedPath = value
+                Else
+                    CType(owner, FileDialog).FileName = value
+                End If
+                f.DialogResult = DialogResult.OK
+            Else
+                f.DialogResult = DialogResult.Cancel
+            End If
+        End If
+        SyncLock open
+            open.Remove(f)
+        End SyncLock
+    End Sub
+
+    ''' <summary>Runs action on the form's thread and returns its value.</summary>
+    Public Function Run(Of T)(action As Func(Of T)) As T
+        Return CType(Form.Invoke(action), T)
+    End Function
+
+    Public Sub Run(action As Action)
+        Form.Invoke(action)
+    End Sub
+
+    ''' <summary>Waits up to seconds for condition, checked on the form's thread.</summary>
+    Public Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 60)
+        Dim deadline = Date.Now.AddSeconds(seconds)
+        Do Until Run(condition)
+            If Date.Now > deadline Then Throw New TimeoutException("condition not met; shown: " & String.Join(" | ", Shown))
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    ''' <summary>Waits up to seconds for a file or folder to appear.</summary>
+    Public Shared Sub WaitForPath(path As String, Optional seconds As Integer = 60)
+        Dim deadline = Date.Now.AddSeconds(seconds)
+        Do Until File.Exists(path) OrElse Directory.Exists(path)
+            If Date.Now > deadline Then Throw New TimeoutException(path & " did not appear")
+            Thread.Sleep(50)
+        Loop
+        Thread.Sleep(300)
+    End Sub
+
+    ''' <summary>Sets a control's text, raising its TextChanged as typing would.</summary>
+    Public Sub Type(box As Control, text As String)
+        Run(Sub() box.Text = text)
+    End Sub
+
+    ''' <summary>
+    ''' Selects the tabs that hold the control, clicks it and waits until its handler, the dialogs it
+    ''' opened and any job it started are over and the form is enabled again.
+    ''' </summary>
+    Public Sub Click(control As Control, Optional seconds As Integer = 120)
+        Dim done As New ManualResetEventSlim()
+        Form.BeginInvoke(Sub()
+                             Try
+                                 Dim p = control.Parent
+                                 Do Until p Is Nothing
+                                     If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = CType(p, TabPage)
+                                     p = p.Parent
+                                 Loop
+                                 control.GetType().GetMethod("OnClick", Hidden).Invoke(control, New Object() {EventArgs.Empty})
+                             Finally
+                                 done.Set()
+                             End Try
+                         End Sub)
+        If Not done.Wait(seconds * 1000) Then Throw New TimeoutException("click did not return; shown: " & String.Join(" | ", Shown))
+        WaitIdle(seconds)
+    End Sub
+
+    ''' <summary>Waits until the form is enabled and no dialog is open, twice in a row.</summary>
+    Public Sub WaitIdle(Optional seconds As Integer = 120)
+        Dim deadline = Date.Now.AddSeconds(seconds)
+        Dim calm = 0
+        Do While calm < 2
+            Thread.Sleep(150)
+            Dim busy As Boolean
+            SyncLock open
+                busy = open.Count > 0
+            End SyncLock
+            calm = If(Not busy AndAlso Run(Function() Form.Enabled), calm + 1, 0)
+            If Date.Now > deadline Then Throw New TimeoutException("form stayed busy; shown: " & String.Join(" | ", Shown))
+        Loop
+    End Sub
+
+    ''' <summary>The text of the log window that the user sees.</summary>
+    Public ReadOnly Property Log As String
+        Get
+            Return Run(Function() Global.MileTra.My.MyProject.Forms.LogWindow.TextBox1.Text)
+        End Get
+    End Property
+
+    ''' <summary>Closes MileTra as the user would and waits until its window is gone.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            If Form.IsHandleCreated Then Form.BeginInvoke(Sub() Form.Close())
+            Dim deadline = Date.Now.AddSeconds(20)
+            Do While FindForm(Of Global.MileTra.MileTra)() IsNot Nothing AndAlso Date.Now < deadline
+                Thread.Sleep(50)
+            Loop
+        Finally
+            stopping = True
+        End Try
+    End Sub
+End Class
