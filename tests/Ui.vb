@@ -79,6 +79,9 @@ Public NotInheritable Class Ui
             Catch ex As Exception
                 Continue Do
             End Try
+            ' A file or folder dialog keeps its window between showings: it is new again once it
+            ' has gone.
+            seen.IntersectWith(forms.Where(Function(f) f.Visible))
             For Each f In forms
                 If seen.Contains(f) OrElse Not f.IsHandleCreated OrElse Not f.Visible Then Continue For
                 If f.GetType().Name = "MessageBoxForm" OrElse f.GetType() Is GetType(Form) OrElse DialogForm.IsAssignableFrom(f.GetType()) Then
@@ -86,7 +89,13 @@ Public NotInheritable Class Ui
                     SyncLock open
                         open.Add(f)
                     End SyncLock
-                    f.BeginInvoke(Sub() Reply(f))
+                    f.BeginInvoke(Sub()
+                                      Try
+                                          Reply(f)
+                                      Catch ex As Exception
+                                          Unanswered.Add(ex.ToString())
+                                      End Try
+                                  End Sub)
                 End If
             Next
         Loop
@@ -123,12 +132,15 @@ Public NotInheritable Class Ui
         Else
             Dim owner = DialogForm.GetField("owner", Hidden).GetValue(f)
             If NextAnswer(owner.GetType().Name, value) AndAlso value IsNot Nothing Then
+                ' The path is typed where the user would type it, and the dialog's own OK button
+                ' pressed.
                 If TypeOf owner Is FolderBrowserDialog Then
                     CType(owner, FolderBrowserDialog).SelectedPath = value
+                    CType(GetType(FolderBrowserDialog).GetField("okButton", Hidden).GetValue(owner), Button).PerformClick()
                 Else
-                    CType(owner, FileDialog).FileName = value
+                    CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(owner), ComboBox).Text = value
+                    CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(owner), Button).PerformClick()
                 End If
-                f.DialogResult = DialogResult.OK
             Else
                 f.DialogResult = DialogResult.Cancel
             End If
