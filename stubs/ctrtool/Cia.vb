@@ -35,7 +35,7 @@ Module Cia
         Dim c As New CiaFile(d)
         Dim parts = {("certs", c.Certs, &H8), ("tik", c.Ticket, &HC), ("tmd", c.Tmd, &H10), ("meta", c.Meta, &H14)}
         For Each p In parts
-            If opts.ContainsKey(p.Item1) Then Save(opts(p.Item1), Slice(d, p.Item2, U32(d, p.Item3)))
+            If opts.ContainsKey(p.Item1) And U32(d, p.Item3) <> 0 Then Save(opts(p.Item1), Slice(d, p.Item2, U32(d, p.Item3)))
         Next
         If opts.ContainsKey("contents") Then
             For Each r In c.Chunks.Where(Function(x) x.Offset >= 0)

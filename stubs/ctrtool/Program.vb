@@ -77,7 +77,7 @@ Module Bin
         End Using
     End Function
     Function Align(v As Long, a As Long) As Long
-        Return (v + a - 1) \ a * a
+        Return ((v + a - 1) \ a) * a
     End Function
     Function Slice(d As Byte(), o As Long, n As Long) As Byte()
         Dim r(CInt(n) - 1) As Byte
