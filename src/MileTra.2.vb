@@ -351,10 +351,10 @@ Partial Public Class MileTra
             ' list and CiaR share the same numbering. It has to run before RemoveAt, which changes
             ' SelectedItem and SelectedIndex.
             CxiCiaDatabase.Remove(CiaR.SelectedItem & ":" & CiaR.SelectedIndex & ":" & CiaR.SelectedIndex)
-            indextracker -= 1
             ' With nothing selected, SelectedIndex is -1, so RemoveAt throws and the catch shows
             ' the selection message. The Remove above simply finds no match in that case.
             CiaR.Items.RemoveAt(CiaR.SelectedIndex)
+            indextracker -= 1
             ' Renumbers the remaining entries so there is no gap. Removing a from a:0:0, b:1:1,
             ' c:2:2 leaves b:0:0, c:1:1.
             RebuildIndex()

@@ -196,7 +196,12 @@ Public NotInheritable Class Ui
                                      If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = CType(p, TabPage)
                                      p = p.Parent
                                  Loop
-                                 control.GetType().GetMethod("OnClick", Hidden).Invoke(control, New Object() {EventArgs.Empty})
+                                 If TypeOf control Is LinkLabel Then
+                                     ' A link answers a click on its link, not on the label.
+                                     GetType(LinkLabel).GetMethod("OnLinkClicked", Hidden).Invoke(control, New Object() {New LinkLabelLinkClickedEventArgs(CType(control, LinkLabel).Links(0))})
+                                 Else
+                                     control.GetType().GetMethod("OnClick", Hidden).Invoke(control, New Object() {EventArgs.Empty})
+                                 End If
                              Finally
                                  done.Set()
                              End Try
