@@ -3,7 +3,8 @@
 ' it, and exits.
 Module Program
     Sub Main()
-        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
+        ' MileTra names the helper with backslashes, which only Windows reads as separators.
+        Dim folder As String = Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly().Location.Replace("\"c, Path.DirectorySeparatorChar))
         Console.WriteLine("DebugPaste stand-in: log of " & folder)
         For Each f As String In Directory.GetFiles(folder).OrderBy(Function(n) n)
             Console.WriteLine(Path.GetFileName(f) & " " & New FileInfo(f).Length & " bytes")
