@@ -55,6 +55,7 @@ Partial Public Class MileTra
                 ' UseShellExecute must be False for RedirectStandardOutput to be allowed.
                 cp.StartInfo.UseShellExecute = False
                 cp.StartInfo.RedirectStandardOutput = True
+                cp.StartInfo.RedirectStandardError = True
                 cp.StartInfo.CreateNoWindow = True
                 Try
                     cp.Start()
@@ -75,10 +76,11 @@ Partial Public Class MileTra
                     ' Read all output before WaitForExit. If the tool fills the redirected pipe
                     ' while this thread is waiting, both sides block. Output is split on LF only,
                     ' so pieces may keep a trailing CR; the StartsWith check below still matches.
-                    Dim Log2 As String() = cp.StandardOutput.ReadToEnd().Split(Chr(10))
+                    ' ctrtool's "error:" lines come on standard error, read after standard output.
+                    Dim Log2 As String() = (cp.StandardOutput.ReadToEnd() & cp.StandardError.ReadToEnd()).Split(Chr(10))
                     For Each q As String In Log2
                         LogWindow.LogAdd(q & Environment.NewLine)
-                        If q.StartsWith("ERROR:") Then
+                        If q.StartsWith("error:") Then
                             log = log & q
                         End If
                     Next
@@ -94,7 +96,7 @@ Partial Public Class MileTra
                 End Try
 
 
-                ' Failure is judged only from output lines starting with "ERROR:". Those lines are
+                ' Failure is judged only from output lines starting with "error:". Those lines are
                 ' joined without separators into the message shown.
                 If Not String.IsNullOrEmpty(log) Then
                     MsgBox(log, MsgBoxStyle.Critical)

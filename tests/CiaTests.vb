@@ -131,7 +131,13 @@ Public Class CiaTests
             For Each folder In {out, Path.Combine(dir, "FIRM-Files")}
                 Assert.Equal({CiaData.Filled(&H80, 5), CiaData.Filled(&H80, 6)}, Saved(folder, "firm_0_08006000.bin", "firm_2_1FF00000.bin"))
             Next
+            ' A FIRM-Files that is a file cannot take the sections: ctrtool's error is shown.
+            Directory.Delete(Path.Combine(dir, "FIRM-Files"), True)
+            File.WriteAllText(Path.Combine(dir, "FIRM-Files"), "")
+            ui.Answer("OK", firm, "No")
+            ui.Click(ui.Form.Button33)
             Assert.Equal(2, ui.Shown.Where(Function(s) s = "Extraction complete!").Count)
+            Assert.StartsWith("error: ", ui.Shown.Last())
         End Using
     End Sub
 
