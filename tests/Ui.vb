@@ -19,6 +19,8 @@ Public NotInheritable Class Ui
     Public ReadOnly Unanswered As New List(Of String)
     Private ReadOnly answers As New Queue(Of String)
     Private ReadOnly seen As New HashSet(Of Form)
+    ''' <summary>Answered dialogs that have been hidden since (see Reply).</summary>
+    Private ReadOnly closedDialogs As New HashSet(Of Form)
     Private ReadOnly open As New HashSet(Of Form)
     Private stopping As Boolean
 
@@ -82,6 +84,10 @@ Public NotInheritable Class Ui
             ' A file or folder dialog keeps its window between showings: it is new again once it
             ' has gone.
             seen.IntersectWith(forms.Where(Function(f) f.Visible))
+            SyncLock closedDialogs
+                seen.ExceptWith(closedDialogs)
+                closedDialogs.Clear()
+            End SyncLock
             For Each f In forms
                 If seen.Contains(f) OrElse Not f.IsHandleCreated OrElse Not f.Visible Then Continue For
                 If f.GetType().Name = "MessageBoxForm" OrElse f.GetType() Is GetType(Form) OrElse DialogForm.IsAssignableFrom(f.GetType()) Then
@@ -130,6 +136,17 @@ Public NotInheritable Class Ui
                 f.DialogResult = DialogResult.Cancel
             End If
         Else
+            ' The window serves the dialog's next showing too, which can follow before the poller
+            ' sees it go: it counts as new again once it has been hidden.
+            Dim gone As EventHandler = Nothing
+            gone = Sub()
+                       If f.Visible Then Return
+                       RemoveHandler f.VisibleChanged, gone
+                       SyncLock closedDialogs
+                           closedDialogs.Add(f)
+                       End SyncLock
+                   End Sub
+            AddHandler f.VisibleChanged, gone
             Dim owner = DialogForm.GetField("owner", Hidden).GetValue(f)
             If NextAnswer(owner.GetType().Name, value) AndAlso value IsNot Nothing Then
                 ' The path is typed where the user would type it, and the dialog's own OK button
