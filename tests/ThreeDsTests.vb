@@ -30,7 +30,11 @@ Public Class ThreeDsTests
             Dim f = ui.Form
             ui.Click(f.Button34)
             ui.Type(f.TextBox18, image)
-            ui.Run(Sub() f.part1.Items.Cast(Of String).ToList().ForEach(Sub(i) f.part1.SetItemChecked(f.part1.Items.IndexOf(i), False)))
+            ui.Run(Sub()
+                       For i = 0 To f.part1.Items.Count - 1
+                           f.part1.SetItemChecked(i, False)
+                       Next
+                   End Sub)
             ui.Click(f.Button34)
             Advanced(ui, f.LinkLabel2, ("ComboBox1", "h.bin"), ("ComboBox9", "zero.bin"), ("ComboBox11", "one.bin"), ("ComboBox16", "seven.bin"))
             ui.Run(Sub() f.part1.SetItemChecked(0, True))
@@ -94,6 +98,9 @@ Public Class ThreeDsTests
                          "Autodetect failed! Please type the partition number that this file is for!", "Invaild partition code!",
                          "Autodetect failed! Please type the partition number that this file is for!"},
                          ui.Shown.Where(Function(s) Not s.StartsWith("Type the")))
+            ' Remove takes the selected name only.
+            ui.Click(f.Button42)
+            Assert.Equal(2, ui.Run(Function() f.Cfa3ds.Items.Count))
             ui.Run(Sub() f.Cfa3ds.SelectedItem = "game.cxi")
             ui.Click(f.Button42)
             Assert.Equal({"extra.cfa"}, ui.Run(Function() f.Cfa3ds.Items.Cast(Of String)().ToArray()))
