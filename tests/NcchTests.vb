@@ -187,6 +187,12 @@ Public Class NcchTests
                                            w.ComboBox5.Text = "r.bin"
                                        End Sub)
             Assert.True(ui.Run(Function() f.ncchhr.Checked AndAlso f.Button9.Enabled))
+            ' A file the ExeFS header names is missing: the tool's error is shown.
+            File.Move(Path.Combine(other, "exefs2", "icon.bin"), Path.Combine(other, "icon.bin"))
+            ui.Click(f.Button9)
+            Assert.StartsWith("ERROR: ", ui.Shown.Last())
+            Assert.Contains("icon.bin", ui.Shown.Last())
+            File.Move(Path.Combine(other, "icon.bin"), Path.Combine(other, "exefs2", "icon.bin"))
             ui.Click(f.Button9)
             Assert.Equal("Done!", ui.Shown.Last())
         End Using

@@ -29,7 +29,7 @@ Module ExeFs
                 Dim data = File.ReadAllBytes(Path.Combine(o.Value("--exefs-dir"), FileName(header, i)))
                 BitConverter.GetBytes(CUInt(out.Length - &H200)).CopyTo(header, i * &H10 + 8)
                 BitConverter.GetBytes(data.Length).CopyTo(header, i * &H10 + 12)
-                Ncch.Sha(data, data.Length).CopyTo(header, &HC0 + (9 - i) * &H20)
+                Ncch.Sha(data, 0, data.Length).CopyTo(header, &HC0 + (9 - i) * &H20)
                 out.Write(data, 0, data.Length)
                 Ncch.Pad(out)
                 o.Say("load: " & FileName(header, i))

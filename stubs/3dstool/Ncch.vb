@@ -31,31 +31,28 @@ Module Ncch
         Dim header = File.ReadAllBytes(o.Value("--header"))
         If header.Length < &H200 OrElse Encoding.ASCII.GetString(header, &H100, 4) <> "NCCH" Then Throw New InvalidDataException(o.Value("--header") & " is not an NCCH header")
         ReDim Preserve header(&H1FF)
-        Dim data As New Dictionary(Of Integer, Byte())
         Using out As New MemoryStream()
             out.Write(header, 0, &H200)
             Dim exh = Load(o, "--exh")
             BitConverter.GetBytes(If(exh.Length > 0, &H400, 0)).CopyTo(header, &H180)
-            Array.Copy(If(exh.Length > 0, Sha(exh, Math.Min(exh.Length, &H400)), New Byte(31) {}), 0, header, &H160, 32)
+            Array.Copy(If(exh.Length > 0, Sha(exh, 0, Math.Min(exh.Length, &H400)), New Byte(31) {}), 0, header, &H160, 32)
             out.Write(exh, 0, exh.Length)
             Pad(out)
             For Each p In Parts
-                data(p.field) = Load(o, p.name)
-                BitConverter.GetBytes(CUInt(If(data(p.field).Length > 0, out.Length \ &H200, 0))).CopyTo(header, p.field)
-                BitConverter.GetBytes(CUInt((data(p.field).Length + &H1FF) \ &H200)).CopyTo(header, p.field + 4)
-                out.Write(data(p.field), 0, data(p.field).Length)
+                Dim part = Load(o, p.name)
+                BitConverter.GetBytes(CUInt(If(part.Length > 0, out.Length \ &H200, 0))).CopyTo(header, p.field)
+                BitConverter.GetBytes((part.Length + &H1FF) \ &H200).CopyTo(header, p.field + 4)
+                out.Write(part, 0, part.Length)
                 Pad(out)
             Next
             For Each h In Hashed
                 ' The hash region keeps the size the header gives it (one unit when none), within the part.
-                Dim units = Math.Min(Math.Max(BitConverter.ToUInt32(header, h.region), 1UI), BitConverter.ToUInt32(header, h.field + 4))
-                BitConverter.GetBytes(CUInt(units)).CopyTo(header, h.region)
+                Dim units = Math.Min(Math.Max(BitConverter.ToInt32(header, h.region), 1), BitConverter.ToInt32(header, h.field + 4))
+                BitConverter.GetBytes(units).CopyTo(header, h.region)
                 If units = 0 Then
                     Array.Clear(header, h.hash, 32)
                 ElseIf o.Value(h.keep) Is Nothing Then
-                    Dim region = data(h.field)
-                    ReDim Preserve region(CInt(units * &H200 - 1))
-                    Sha(region, region.Length).CopyTo(header, h.hash)
+                    Sha(out.GetBuffer(), BitConverter.ToInt32(header, h.field) * &H200, units * &H200).CopyTo(header, h.hash)
                 End If
             Next
             BitConverter.GetBytes(CUInt(out.Length \ &H200)).CopyTo(header, &H104)
@@ -75,9 +72,9 @@ Module Ncch
         Return File.ReadAllBytes(o.Value(name))
     End Function
 
-    Friend Function Sha(b As Byte(), length As Integer) As Byte()
+    Friend Function Sha(b As Byte(), offset As Integer, length As Integer) As Byte()
         Using s = Security.Cryptography.SHA256.Create()
-            Return s.ComputeHash(b, 0, length)
+            Return s.ComputeHash(b, offset, length)
         End Using
     End Function
 
