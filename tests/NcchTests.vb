@@ -34,6 +34,15 @@ Public Class NcchTests
         ui.Click(ui.Form.Button4)
     End Sub
 
+    ''' <summary>Extracts the NCCH into a new folder, which it returns, and selects the Rebuild NCCH tab.</summary>
+    Private Shared Function ExtractForRebuild(ui As Ui) As String
+        Dim src = NewFolder(), work = NewFolder()
+        File.WriteAllBytes(Path.Combine(src, "game.cxi"), Ncch())
+        ExtractNcch(ui, Path.Combine(src, "game.cxi"), work)
+        ui.Run(Sub() ui.Form.threedstabs.SelectedTab = ui.Form.TabPage4)
+        Return work
+    End Function
+
     ''' <summary>Opens the options window by its link (on its tab), lets fill type the names and presses OK.</summary>
     Private Shared Sub Advanced(ui As Ui, link As LinkLabel, fill As Action(Of Global.MileTra.OptionsWindow))
         ui.Run(Sub() ui.Form.threedstabs.SelectedTab = CType(link.Parent, TabPage))
@@ -111,12 +120,9 @@ Public Class NcchTests
 
     <Fact>
     Public Sub RebuildNcchRoundTripsAndAppliesTheHashAndEncryptionOptions()
-        Dim src = NewFolder(), work = NewFolder(), again = NewFolder()
-        File.WriteAllBytes(Path.Combine(src, "game.cxi"), Ncch())
+        Dim again = NewFolder()
         Using ui As New Ui()
-            Dim f = ui.Form
-            ExtractNcch(ui, Path.Combine(src, "game.cxi"), work)
-            ui.Run(Sub() f.threedstabs.SelectedTab = f.TabPage4)
+            Dim f = ui.Form, work = ExtractForRebuild(ui)
             ui.Type(f.TextBox5, work)
             Assert.True(ui.Run(Function() {f.ncchhr, f.exheaderr, f.exefsr, f.romfsr, f.logor, f.plainr}.All(Function(c) c.Checked AndAlso c.Enabled) AndAlso f.Button9.Enabled AndAlso Not f.ncchinvaild.Visible))
             ' The defaults: both 'Dont update' boxes checked, encryption None.
@@ -150,12 +156,10 @@ Public Class NcchTests
 
     <Fact>
     Public Sub RebuildNcchChecksTheFolderAndUsesBrowsedFoldersAndAdvancedNames()
-        Dim src = NewFolder(), work = NewFolder(), other = NewFolder()
-        File.WriteAllBytes(Path.Combine(src, "game.cxi"), Ncch())
+        Dim other = NewFolder(), work As String
         Using ui As New Ui()
             Dim f = ui.Form
-            ExtractNcch(ui, Path.Combine(src, "game.cxi"), work)
-            ui.Run(Sub() f.threedstabs.SelectedTab = f.TabPage4)
+            work = ExtractForRebuild(ui)
             Dim boxes = {f.logor, f.plainr, f.romfsr, f.ncchhr, f.exheaderr, f.exefsr}
             Dim parts = {"logo.bcma.lz", "plain.bin", "romfs", "ncchheader.bin", "exheader.bin", "exefs"}
             ' Each part taken away in turn: its box says '(not found)'; only the header, exheader
