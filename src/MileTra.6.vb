@@ -531,7 +531,7 @@ Partial Public Class MileTra
             End If
         End If
 
-        If String.IsNullOrEmpty(command) Then
+        If Not command.Contains("--section") Then
             MsgBox("You need to check at least one partition type!", vbExclamation)
             Me.Enabled = True
             Exit Sub
