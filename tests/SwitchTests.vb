@@ -151,4 +151,58 @@ Public Class SwitchTests
             Assert.Equal("Not a switch file.", ui.Shown.Last())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ConvertNspToXciThenExtractIt()
+        Dim dir = NewFolder()
+        Dim nsp = Written(dir, ("game.nsp", Pack("PFS0", NspFiles())))(0)
+        Using ui As New Ui()
+            Dim f = ui.Form
+            For Each answers In New String()() {New String() {"Cancel"}, New String() {"OK", Nothing}, New String() {"OK", nsp, Nothing}}
+                ui.Answer(answers)
+                ui.Click(f.Button55)
+            Next
+            Assert.Equal({nsp}, Directory.GetFileSystemEntries(dir))
+            ui.Answer("OK", nsp, dir & "/converted")
+            ui.Click(f.Button55)
+            Assert.Equal("Converted the NSP to " & dir & "/converted.xci", ui.Shown.Last())
+            Assert.True(ui.Run(Function() f.Enabled))
+            ' The card size comes from game_info_preset.ini.
+            Assert.Equal(&HF8, File.ReadAllBytes(dir & "/converted.xci")(&H10D))
+            ui.Type(f.TextBox27, dir & "/converted.xci")
+            ui.Type(f.TextBox28, dir & "\back")
+            ui.Click(f.Xciextract)
+            AssertFiles(dir & "/back/secure", NspFiles())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImportKeysCopiesTheChosenFileIntoTheHome()
+        ' Mono reads HOME once, at start, so the run gets a temporary one from tests/test.runsettings.
+        Dim home = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)
+        Assert.StartsWith(Path.GetTempPath(), home & "/")
+        If Directory.Exists(home & "/.switch") Then Directory.Delete(home & "/.switch", True)
+        Dim keys = home & "/.switch/prod.keys"
+        Dim paths = Written(NewFolder(), ("a.keys", {1}), ("b.keys", {2}), ("c.keys", {3}))
+        Using ui As New Ui()
+            Dim f = ui.Form
+            Assert.False(ui.Run(Function() f.ImportKeys.Visible))
+            ui.Run(Sub() f.Main.SelectedTab = f.switchmode)
+            Assert.True(ui.Run(Function() f.ImportKeys.Visible))
+            ui.Answer("OK", paths(0))
+            ui.Click(f.ImportKeys)
+            Assert.Equal({1}, File.ReadAllBytes(keys))
+            ui.Answer("OK", paths(1), "OK")
+            ui.Click(f.ImportKeys)
+            Assert.Equal({2}, File.ReadAllBytes(keys))
+            ui.Answer("OK", paths(2), "Cancel")
+            ui.Click(f.ImportKeys)
+            ui.Answer("OK", Nothing)
+            ui.Click(f.ImportKeys)
+            Assert.Equal({2}, File.ReadAllBytes(keys))
+            Assert.Equal("", ui.Run(Function() f.TextBox27.Text))
+            Dim ask = "Do you want to import your switch keys file?"
+            Assert.Equal({ask, ask, "Keys already exists, update it?", "Successfully added keys.", ask, "Keys already exists, update it?", ask}, ui.Shown)
+        End Using
+    End Sub
 End Class
