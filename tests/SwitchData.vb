@@ -6,11 +6,6 @@ Public Module SwitchData
     Public ReadOnly Level As Byte() = Enumerable.Range(0, 300).Select(Function(i) CByte(i Mod 251)).ToArray()
     Public ReadOnly Code As Byte() = Encoding.UTF8.GetBytes("main code")
 
-    ''' <summary>A new empty folder under the temporary folder.</summary>
-    Function NewFolder() As String
-        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "miletra-switch-" & Guid.NewGuid().ToString("N"))).FullName
-    End Function
-
     Sub Put(target As Byte(), offset As Integer, value As Object)
         Dim bytes = If(TypeOf value Is String, Encoding.ASCII.GetBytes(CStr(value)), If(TypeOf value Is Byte(), CType(value, Byte()), BitConverter.GetBytes(value)))
         bytes.CopyTo(target, offset)

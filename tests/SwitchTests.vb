@@ -1,22 +1,30 @@
 ''' <summary>The Switch jobs, run through the form on files built by SwitchData.</summary>
 Public Class SwitchTests
+    Implements IDisposable
+    ''' <summary>Each test's own folder, removed after it.</summary>
+    Private ReadOnly dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "miletra-switch-" & Guid.NewGuid().ToString("N"))).FullName
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(dir, True)
+    End Sub
+
     Private Shared Sub AssertFiles(folder As String, files As IEnumerable(Of (Name As String, Data As Byte())))
         For Each f In files
             Assert.Equal(f.Data, File.ReadAllBytes(Path.Combine(folder, f.Name)))
         Next
     End Sub
 
-    Private Shared Function Written(folder As String, ParamArray files As (Name As String, Data As Byte())()) As String()
+    ''' <summary>Writes the files into the test's folder and returns their paths.</summary>
+    Private Function Written(ParamArray files As (Name As String, Data As Byte())()) As String()
         Return files.Select(Function(f)
-                                File.WriteAllBytes(Path.Combine(folder, f.Name), f.Data)
-                                Return Path.Combine(folder, f.Name)
+                                File.WriteAllBytes(Path.Combine(dir, f.Name), f.Data)
+                                Return Path.Combine(dir, f.Name)
                             End Function).ToArray()
     End Function
 
     <Fact>
     Public Sub ExtractNspIntoAFolderOrBesideItThenItsLargestNca()
-        Dim dir = NewFolder()
-        Dim paths = Written(dir, ("game.nsp", Pack("PFS0", NspFiles())), ("notes.nsp", Hello), ("blocker", Hello))
+        Dim paths = Written(("game.nsp", Pack("PFS0", NspFiles())), ("notes.nsp", Hello), ("blocker", Hello))
         Using ui As New Ui()
             Dim f = ui.Form
             ui.Click(f.nspextract)
@@ -57,24 +65,20 @@ Public Class SwitchTests
 
     <Fact>
     Public Sub ExtractNcaSectionsAsFolderOrFile()
-        Dim dir = NewFolder()
-        Dim paths = Written(dir, ("game.nca", Nca()), ("locked.nca", Nca(True)))
+        Dim paths = Written(("game.nca", Nca()), ("locked.nca", Nca(True)))
         Using ui As New Ui()
             Dim f = ui.Form
             ui.Type(f.TextBox26, paths(0))
             ui.Type(f.TextBox29, TitleKey)
-            ui.Run(Sub()
-                       f.exefsc.Checked = False
-                       f.romfsc.Checked = False
-                       f.logoc.Checked = False
-                   End Sub)
-            ui.Click(f.Ncaextract)
-            ui.Run(Sub()
-                       f.exefsc.Checked = True
-                       f.romfsc.Checked = True
-                       f.logoc.Checked = True
-                   End Sub)
-            ui.Click(f.Ncaextract)
+            ' No section, then the default ones: ExeFS as a folder, RomFS as a file, the absent logo.
+            For Each checked In {False, True}
+                ui.Run(Sub()
+                           f.exefsc.Checked = checked
+                           f.romfsc.Checked = checked
+                           f.logoc.Checked = checked
+                       End Sub)
+                ui.Click(f.Ncaextract)
+            Next
             AssertFiles(dir, {("main", Code), ("main.npdm", Npdm())})
             Assert.Equal(Sections()(1), File.ReadAllBytes(dir & "/RomFS.romfs").Take(Sections()(1).Length))
             Assert.Contains("Titlekey: " & TitleKey, ui.Log)
@@ -86,8 +90,7 @@ Public Class SwitchTests
 
     <Fact>
     Public Sub ExtractXciPartitionsIntoAFolderOrBesideIt()
-        Dim dir = NewFolder()
-        Dim paths = Written(dir, ("game.xci", Xci()), ("fake.xci", Hello))
+        Dim paths = Written(("game.xci", Xci()), ("fake.xci", Hello))
         Using ui As New Ui()
             Dim f = ui.Form
             ui.Run(Sub() f.logoutputxci.Checked = True)
@@ -109,9 +112,8 @@ Public Class SwitchTests
 
     <Fact>
     Public Sub ExtractOtherFormats()
-        Dim dir = NewFolder()
         Dim tree = {("hello.txt", Hello), ("data/level.bin", Level)}
-        Dim paths = Written(dir, ("game.romfs", RomFs(tree)), ("part.hfs0", Pack("HFS0", NspFiles())), ("main.npdm", Npdm()),
+        Dim paths = Written(("game.romfs", RomFs(tree)), ("part.hfs0", Pack("HFS0", NspFiles())), ("main.npdm", Npdm()),
                             ("a.nca", Hello), ("a.xci", Hello), ("a.nsp", Hello), ("package1.pk11", Hello))
         Using ui As New Ui()
             For Each p In paths
@@ -134,8 +136,7 @@ Public Class SwitchTests
 
     <Fact>
     Public Sub AdvancedInfoOnNspNcaAndXci()
-        Dim dir = NewFolder()
-        Dim paths = Written(dir, ("game.nsp", Pack("PFS0", NspFiles())), ("game.nca", Nca()), ("game.xci", Xci()), ("readme.bin", Hello))
+        Dim paths = Written(("game.nsp", Pack("PFS0", NspFiles())), ("game.nca", Nca()), ("game.xci", Xci()), ("readme.bin", Hello))
         Using ui As New Ui()
             Dim logs As New List(Of String)
             For Each p In paths
@@ -154,8 +155,7 @@ Public Class SwitchTests
 
     <Fact>
     Public Sub ConvertNspToXciThenExtractIt()
-        Dim dir = NewFolder()
-        Dim nsp = Written(dir, ("game.nsp", Pack("PFS0", NspFiles())))(0)
+        Dim nsp = Written(("game.nsp", Pack("PFS0", NspFiles())))(0)
         Using ui As New Ui()
             Dim f = ui.Form
             For Each answers In New String()() {New String() {"Cancel"}, New String() {"OK", Nothing}, New String() {"OK", nsp, Nothing}}
@@ -183,7 +183,7 @@ Public Class SwitchTests
         Assert.StartsWith(Path.GetTempPath(), home & "/")
         If Directory.Exists(home & "/.switch") Then Directory.Delete(home & "/.switch", True)
         Dim keys = home & "/.switch/prod.keys"
-        Dim paths = Written(NewFolder(), ("a.keys", {1}), ("b.keys", {2}), ("c.keys", {3}))
+        Dim paths = Written(("a.keys", {1}), ("b.keys", {2}), ("c.keys", {3}))
         Using ui As New Ui()
             Dim f = ui.Form
             Assert.False(ui.Run(Function() f.ImportKeys.Visible))

@@ -23,6 +23,8 @@ Public NotInheritable Class Ui
     Private stopping As Boolean
 
     Public Sub New()
+        ' The file dialogs fall back to the Desktop folder, which a fresh home lacks.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop, Environment.SpecialFolderOption.DoNotVerify))
         Dim appThread As New Thread(Sub() Call New Global.MileTra.My.MyApplication().Run(New String() {}))
         appThread.SetApartmentState(ApartmentState.STA)
         appThread.IsBackground = True
