@@ -44,12 +44,8 @@ Module Program
             End Try
             Dim type = If(Value("--intype"), "nca")
             Select Case type
-                Case "pfs0", "hfs0"
-                    Dim files = Container(0, type.ToUpper())
-                    List(type, files)
-                    ExtractTo(Value("--outdir"), files)
-                Case "romfs"
-                    Dim files = RomFs(0)
+                Case "pfs0", "hfs0", "romfs"
+                    Dim files = If(type = "romfs", RomFs(0), Container(0, type.ToUpper()))
                     List(type, files)
                     ExtractTo(Value("--outdir"), files)
                 Case "xci"
