@@ -69,29 +69,4 @@ Public Module CiaData
         Next
         Return b
     End Function
-
-    ''' <summary>An NCCH whose RomFS holds a.bin and b.bin in the root and c.bin in folder d.</summary>
-    Function Ncch() As Byte()
-        Dim b = Filled(&H400, 0)
-        Encoding.ASCII.GetBytes("NCCH").CopyTo(b, &H100)
-        Put(b, &H104, 2)
-        Put(b, &H1B0, 1) : Put(b, &H1B4, 1)
-        Dim r = &H200
-        ' Header: no hash tables; directory entries at 0x28 (root, then d), file entries at 0x60.
-        For Each v In {&H28, &H28, 0, &H28, &H38, &H60, 0, &H60, &H84, &H100}.Select(Function(x, i) (x, i))
-            Put(b, r + v.i * 4, v.x)
-        Next
-        Dim dirs = r + &H28, files = r + &H60
-        For Each e In {(dirs, {0, -1, &H18, 0, -1}, ""), (dirs + &H18, {0, -1, -1, &H58, -1}, "d"),
-                       (files, {0, &H2C}, "a.bin"), (files + &H2C, {0, -1}, "b.bin"), (files + &H58, {&H18, -1}, "c.bin")}
-            For i = 0 To e.Item2.Length - 1
-                Put(b, e.Item1 + i * 4, e.Item2(i))
-            Next
-            Dim nameAt = e.Item1 + If(e.Item1 < files, &H14, &H1C)
-            If e.Item1 >= files Then Put(b, nameAt - 4, -1)
-            Put(b, nameAt, e.Item3.Length * 2)
-            Encoding.Unicode.GetBytes(e.Item3).CopyTo(b, nameAt + 4)
-        Next
-        Return b
-    End Function
 End Module

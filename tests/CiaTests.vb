@@ -105,7 +105,7 @@ Public Class CiaTests
         Using ui As New Ui()
             For Each c In {("game.cia", CiaData.Cia(), "Content 0001: id 00000200, type 0000, size 0x50"),
                            ("game.3ds", CiaData.Ncsd(), "Partition 1: offset 0x00004200, size 0x00000200"),
-                           ("game.cxi", CiaData.Ncch(), "offset 0x00000200, size 0x00000200"),
+                           ("game.cxi", NcchData.Ncch(), "0004000000012345"),
                            ("boot.firm", CiaData.Firm(), "Section 2: offset 0x00000280, address 0x1FF00000, size 0x00000080")}
                 File.WriteAllBytes(Path.Combine(dir, c.Item1), c.Item2)
                 ui.Answer("OK", Path.Combine(dir, c.Item1))
@@ -163,11 +163,11 @@ Public Class CiaTests
     <Fact>
     Public Sub ChoosingNcchSizesTheProgressBarFromTheRomFs()
         Dim ncch = Path.Combine(NewFolder(), "game.cxi")
-        File.WriteAllBytes(ncch, CiaData.Ncch())
+        File.WriteAllBytes(ncch, NcchData.Ncch())
         Using ui As New Ui()
             ui.Type(ui.Form.TextBox1, ncch)
-            ' Three files, and the empty piece after the listing's last line break.
-            Assert.Equal(4, ui.Run(Function() ui.Form.ProgressBar1.Maximum))
+            ' One step a file, and the empty piece after the listing's last line break.
+            Assert.Equal(NcchData.RomFsFiles.Count + 1, ui.Run(Function() ui.Form.ProgressBar1.Maximum))
         End Using
     End Sub
 End Class

@@ -71,11 +71,11 @@ Public Class NcchTests
         Assert.Equal(Logo, Read(out, "logo.bcma.lz"))
         Assert.Equal(ExeFs(), Read(out, "exefs.bin"))
         Assert.Equal(ExeFs().Take(&H200).ToArray(), Read(out, "exefsheader.bin"))
-        Assert.Equal(RomFs(), Read(out, "romfs.bin").Take(RomFs().Length).ToArray())
+        Assert.Equal(NcchData.RomFs(), Read(out, "romfs.bin").Take(NcchData.RomFs().Length).ToArray())
         Assert.Equal({"banner.bin", "code.bin", "decompressed_code.bin", "icon.bin"}, Names(Path.Combine(out, "exefs")))
         Assert.Equal(CodeBlz, Read(out, "exefs/code.bin"))
         Assert.Equal(ExeFsFiles("icon"), Read(out, "exefs/icon.bin"))
-        Assert.Equal(Code, Read(out, "exefs/decompressed_code.bin"))
+        Assert.Equal(NcchData.Code, Read(out, "exefs/decompressed_code.bin"))
         Assert.Equal(RomFsTree, Tree(Path.Combine(out, "romfs")))
         Assert.Equal({"game.cxi"}, Names(src))
     End Sub
@@ -209,7 +209,7 @@ Public Class NcchTests
     <Fact>
     Public Sub MoreTabExtractsAndRebuildsRomFs()
         Dim dir = NewFolder(), custom = NewFolder()
-        File.WriteAllBytes(Path.Combine(dir, "game.romfs"), RomFs())
+        File.WriteAllBytes(Path.Combine(dir, "game.romfs"), NcchData.RomFs())
         Using ui As New Ui()
             Dim f = ui.Form
             ui.Answer("OK", Path.Combine(dir, "game.romfs"), "Cancel")
@@ -253,7 +253,7 @@ Public Class NcchTests
             ui.Click(f.Button27)
             Ui.WaitForPath(Path.Combine(dir, "exefs", "decompressed_code.bin"))
             Assert.Equal(ExeFs().Take(&H200).ToArray(), Read(dir, "exefsheader.bin"))
-            Assert.Equal(Code, Read(dir, "exefs/decompressed_code.bin"))
+            Assert.Equal(NcchData.Code, Read(dir, "exefs/decompressed_code.bin"))
             Assert.Equal(ExeFsFiles("banner"), Read(dir, "exefs/banner.bin"))
             ' Into a chosen folder, header included, without decompressing.
             ui.Answer("OK", Path.Combine(dir, "game.exefs"), "Yes", custom, "Cancel")
@@ -296,7 +296,7 @@ Public Class NcchTests
             Assert.Equal("code.bin recompressed in same folder as original file.", ui.Shown.Last())
             Ui.WaitForPath(Path.Combine(dir, "decompressed_code.bin"))
             Ui.WaitForPath(Path.Combine(other, "code.bin"))
-            Assert.Equal(Code, Read(dir, "decompressed_code.bin"))
+            Assert.Equal(NcchData.Code, Read(dir, "decompressed_code.bin"))
             Assert.InRange(Read(other, "code.bin").Length, 1, data.Length \ 2)
             ' Recompressed code decompresses to what it was.
             ui.Answer("OK", Path.Combine(other, "code.bin"))

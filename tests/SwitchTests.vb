@@ -79,7 +79,7 @@ Public Class SwitchTests
                        End Sub)
                 ui.Click(f.Ncaextract)
             Next
-            AssertFiles(dir, {("main", Code), ("main.npdm", Npdm())})
+            AssertFiles(dir, {("main", SwitchData.Code), ("main.npdm", Npdm())})
             Assert.Equal(Sections()(1), File.ReadAllBytes(dir & "/RomFS.romfs").Take(Sections()(1).Length))
             Assert.Contains("Titlekey: " & TitleKey, ui.Log)
             ui.Type(f.TextBox26, paths(1))
@@ -113,7 +113,7 @@ Public Class SwitchTests
     <Fact>
     Public Sub ExtractOtherFormats()
         Dim tree = {("hello.txt", Hello), ("data/level.bin", Level)}
-        Dim paths = Written(("game.romfs", RomFs(tree)), ("part.hfs0", Pack("HFS0", NspFiles())), ("main.npdm", Npdm()),
+        Dim paths = Written(("game.romfs", SwitchData.RomFs(tree)), ("part.hfs0", Pack("HFS0", NspFiles())), ("main.npdm", Npdm()),
                             ("a.nca", Hello), ("a.xci", Hello), ("a.nsp", Hello), ("package1.pk11", Hello))
         Using ui As New Ui()
             For Each p In paths
