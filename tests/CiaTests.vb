@@ -1,10 +1,4 @@
 Public Class CiaTests
-    Private Shared Function NewFolder() As String
-        Dim d = Path.Combine(Path.GetTempPath(), "ciatests", Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(d)
-        Return d
-    End Function
-
     Private Shared Function Saved(folder As String, ParamArray names As String()) As Byte()()
         Return names.Select(Function(n) File.ReadAllBytes(Path.Combine(folder, n))).ToArray()
     End Function
@@ -12,7 +6,7 @@ Public Class CiaTests
     ''' <summary>Extract CIA writes each content and the sections checked under Show advanced options.</summary>
     <Fact>
     Public Sub ExtractCiaWritesTheContentsAndTheSectionsChecked()
-        Dim dir = NewFolder(), out = Path.Combine(dir, "out"), cia = Path.Combine(dir, "game.cia")
+        Dim dir = Ui.NewFolder(), out = Path.Combine(dir, "out"), cia = Path.Combine(dir, "game.cia")
         Directory.CreateDirectory(out)
         File.WriteAllBytes(cia, CiaData.Cia())
         Dim p = CiaData.CiaParts()
@@ -49,7 +43,7 @@ Public Class CiaTests
     ''' </summary>
     <Fact>
     Public Sub RebuildCiaKeepsTheListOrderAndExtractGivesTheContentsBack()
-        Dim dir = NewFolder(), out = Path.Combine(dir, "out")
+        Dim dir = Ui.NewFolder(), out = Path.Combine(dir, "out")
         Directory.CreateDirectory(out)
         For Each n In {"a.cxi", "b.cfa", "c.cfa"}
             File.WriteAllText(Path.Combine(dir, n), n)
@@ -101,7 +95,7 @@ Public Class CiaTests
     ''' <summary>Get advanced file info logs what ctrtool reads from each format, or says it cannot open the file.</summary>
     <Fact>
     Public Sub FileInfoLogsEachFormat()
-        Dim dir = NewFolder()
+        Dim dir = Ui.NewFolder()
         Using ui As New Ui()
             For Each c In {("game.cia", CiaData.Cia(), "Content 0001: id 00000200, type 0000, size 0x50"),
                            ("game.3ds", CiaData.Ncsd(), "Partition 1: offset 0x00004200, size 0x00000200"),
@@ -121,7 +115,7 @@ Public Class CiaTests
     ''' <summary>Extract FIRM writes each section into the folder chosen, or into FIRM-Files beside the file.</summary>
     <Fact>
     Public Sub ExtractFirmWritesEachSection()
-        Dim dir = NewFolder(), out = Path.Combine(dir, "out"), firm = Path.Combine(dir, "boot.firm")
+        Dim dir = Ui.NewFolder(), out = Path.Combine(dir, "out"), firm = Path.Combine(dir, "boot.firm")
         File.WriteAllBytes(firm, CiaData.Firm())
         Using ui As New Ui()
             ui.Answer("OK", firm, "Yes", out)
@@ -144,7 +138,7 @@ Public Class CiaTests
     ''' <summary>Choosing a 3DS file lists its non-empty partitions, checked; an unknown file is refused.</summary>
     <Fact>
     Public Sub Choosing3dsFileListsItsPartitions()
-        Dim dir = NewFolder()
+        Dim dir = Ui.NewFolder()
         File.WriteAllBytes(Path.Combine(dir, "game.3ds"), CiaData.Ncsd())
         File.WriteAllBytes(Path.Combine(dir, "junk.3ds"), CiaData.Firm().Skip(4).ToArray())
         Using ui As New Ui()
@@ -162,7 +156,7 @@ Public Class CiaTests
     ''' <summary>Choosing an NCCH for Extract NCCH sizes the progress bar from its RomFS listing.</summary>
     <Fact>
     Public Sub ChoosingNcchSizesTheProgressBarFromTheRomFs()
-        Dim ncch = Path.Combine(NewFolder(), "game.cxi")
+        Dim ncch = Path.Combine(Ui.NewFolder(), "game.cxi")
         File.WriteAllBytes(ncch, NcchData.Ncch())
         Using ui As New Ui()
             ui.Type(ui.Form.TextBox1, ncch)

@@ -5,12 +5,6 @@
 Public Class NcchTests
     Private Shared ReadOnly RomFsTree As String() = RomFsFiles.Select(Function(kv) kv.Key & "=" & kv.Value).OrderBy(Function(s) s, StringComparer.Ordinal).ToArray()
 
-    Private Shared Function NewFolder() As String
-        Dim p = Path.Combine(Path.GetTempPath(), "ncch test-" & Guid.NewGuid().ToString("N").Substring(0, 8))
-        Directory.CreateDirectory(p)
-        Return p
-    End Function
-
     Private Shared Function Read(folder As String, name As String) As Byte()
         Return File.ReadAllBytes(Path.Combine(folder, name))
     End Function
@@ -36,29 +30,16 @@ Public Class NcchTests
 
     ''' <summary>Extracts the NCCH into a new folder, which it returns, and selects the Rebuild NCCH tab.</summary>
     Private Shared Function ExtractForRebuild(ui As Ui) As String
-        Dim src = NewFolder(), work = NewFolder()
+        Dim src = Ui.NewFolder(), work = Ui.NewFolder()
         File.WriteAllBytes(Path.Combine(src, "game.cxi"), Ncch())
         ExtractNcch(ui, Path.Combine(src, "game.cxi"), work)
         ui.Run(Sub() ui.Form.threedstabs.SelectedTab = ui.Form.TabPage4)
         Return work
     End Function
 
-    ''' <summary>Opens the options window by its link (on its tab), lets fill type the names and presses OK.</summary>
-    Private Shared Sub Advanced(ui As Ui, link As LinkLabel, fill As Action(Of Global.MileTra.OptionsWindow))
-        ui.Run(Sub() ui.Form.threedstabs.SelectedTab = CType(link.Parent, TabPage))
-        ui.Form.BeginInvoke(Sub() GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))}))
-        ui.WaitFor(Function() Application.OpenForms.OfType(Of Global.MileTra.OptionsWindow)().Any(Function(w) w.Visible))
-        ui.Run(Sub()
-                   Dim w = Application.OpenForms.OfType(Of Global.MileTra.OptionsWindow)().First()
-                   fill(w)
-                   GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w.Button1, {EventArgs.Empty})
-               End Sub)
-        ui.WaitIdle()
-    End Sub
-
     <Fact>
     Public Sub ExtractNcchWritesEachPartAndUnpacksExeFsRomFsAndCode()
-        Dim src = NewFolder(), out = NewFolder()
+        Dim src = Ui.NewFolder(), out = Ui.NewFolder()
         File.WriteAllBytes(Path.Combine(src, "game.cxi"), Ncch())
         Using ui As New Ui()
             ui.Run(Sub() ui.Form.decompcbe.Checked = True)
@@ -82,15 +63,11 @@ Public Class NcchTests
 
     <Fact>
     Public Sub ExtractNcchWritesTheCheckedPartsBesideTheFileUnderTheAdvancedNames()
-        Dim src = NewFolder()
+        Dim src = Ui.NewFolder()
         File.WriteAllBytes(Path.Combine(src, "game.cxi"), Ncch())
         Using ui As New Ui()
             Dim f = ui.Form
-            Advanced(ui, f.LinkLabel4, Sub(w)
-                                           w.ComboBox2.Text = "head.bin"
-                                           w.ComboBox4.Text = "code_dir"
-                                           w.ComboBox8.Text = "efsh.bin"
-                                       End Sub)
+            ui.Advanced(f.LinkLabel4, ("ComboBox2", "head.bin"), ("ComboBox4", "code_dir"), ("ComboBox8", "efsh.bin"))
             ui.Run(Sub()
                        f.exheadere.Checked = False
                        f.romfse.Checked = False
@@ -105,7 +82,7 @@ Public Class NcchTests
 
     <Fact>
     Public Sub ExtractNcchReportsAnEmptyPathAndTheToolsError()
-        Dim src = NewFolder()
+        Dim src = Ui.NewFolder()
         File.WriteAllBytes(Path.Combine(src, "junk.cxi"), New Byte(&H3FF) {})
         Using ui As New Ui()
             ui.Click(ui.Form.Button4)
@@ -120,7 +97,7 @@ Public Class NcchTests
 
     <Fact>
     Public Sub RebuildNcchRoundTripsAndAppliesTheHashAndEncryptionOptions()
-        Dim again = NewFolder()
+        Dim again = Ui.NewFolder()
         Using ui As New Ui()
             Dim f = ui.Form, work = ExtractForRebuild(ui)
             ui.Type(f.TextBox5, work)
@@ -156,7 +133,7 @@ Public Class NcchTests
 
     <Fact>
     Public Sub RebuildNcchChecksTheFolderAndUsesBrowsedFoldersAndAdvancedNames()
-        Dim other = NewFolder(), work As String
+        Dim other = Ui.NewFolder(), work As String
         Using ui As New Ui()
             Dim f = ui.Form
             work = ExtractForRebuild(ui)
@@ -185,11 +162,7 @@ Public Class NcchTests
             ui.WaitFor(Function() f.exefsr.Checked AndAlso f.romfsr.Checked AndAlso f.Button9.Enabled)
             ' The advanced names: the header file read, the ExeFS and RomFS files written.
             File.Move(Path.Combine(work, "ncchheader.bin"), Path.Combine(work, "hdr.bin"))
-            Advanced(ui, f.LinkLabel5, Sub(w)
-                                           w.ComboBox2.Text = "hdr.bin"
-                                           w.ComboBox4.Text = "e.bin"
-                                           w.ComboBox5.Text = "r.bin"
-                                       End Sub)
+            ui.Advanced(f.LinkLabel5, ("ComboBox2", "hdr.bin"), ("ComboBox4", "e.bin"), ("ComboBox5", "r.bin"))
             Assert.True(ui.Run(Function() f.ncchhr.Checked AndAlso f.Button9.Enabled))
             ' A file the ExeFS header names is missing: the tool's error is shown.
             File.Move(Path.Combine(other, "exefs2", "icon.bin"), Path.Combine(other, "icon.bin"))
@@ -208,7 +181,7 @@ Public Class NcchTests
 
     <Fact>
     Public Sub MoreTabExtractsAndRebuildsRomFs()
-        Dim dir = NewFolder(), custom = NewFolder()
+        Dim dir = Ui.NewFolder(), custom = Ui.NewFolder()
         File.WriteAllBytes(Path.Combine(dir, "game.romfs"), NcchData.RomFs())
         Using ui As New Ui()
             Dim f = ui.Form
@@ -230,7 +203,7 @@ Public Class NcchTests
             ui.Click(f.Button30)
             ui.Click(f.Button30)
             For Each image In {"romfs.bin", "chosen.bin"}
-                Dim out = NewFolder()
+                Dim out = Ui.NewFolder()
                 ui.Answer("OK", Path.Combine(dir, image), "Yes", out)
                 ui.Click(f.Button26)
                 Assert.Equal(RomFsTree, Tree(out))
@@ -241,7 +214,7 @@ Public Class NcchTests
 
     <Fact>
     Public Sub MoreTabExtractsAndRebuildsExeFs()
-        Dim dir = NewFolder(), custom = NewFolder()
+        Dim dir = Ui.NewFolder(), custom = Ui.NewFolder()
         File.WriteAllBytes(Path.Combine(dir, "game.exefs"), ExeFs())
         Using ui As New Ui()
             Dim f = ui.Form
@@ -278,7 +251,7 @@ Public Class NcchTests
 
     <Fact>
     Public Sub MoreTabDecompressesAndRecompressesCodeBin()
-        Dim dir = NewFolder(), other = NewFolder()
+        Dim dir = Ui.NewFolder(), other = Ui.NewFolder()
         Dim data = Encoding.ASCII.GetBytes(String.Concat(Enumerable.Range(0, 300).Select(Function(i) "line " & i Mod 7 & ";")))
         File.WriteAllBytes(Path.Combine(dir, "code.bin"), CodeBlz)
         File.WriteAllBytes(Path.Combine(other, "plain_code.bin"), data)

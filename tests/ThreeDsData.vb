@@ -1,12 +1,5 @@
 ''' <summary>Small 3DS inputs for the tests, written byte by byte.</summary>
 Module ThreeDsData
-    ''' <summary>A new empty folder under the temp folder.</summary>
-    Function NewFolder() As String
-        Dim d = Path.Combine(Path.GetTempPath(), "miletra-b-" & Guid.NewGuid().ToString("N").Substring(0, 8))
-        Directory.CreateDirectory(d)
-        Return d
-    End Function
-
     ''' <summary>size bytes counting up from seed, so that every part differs.</summary>
     Function Bytes(size As Integer, seed As Integer) As Byte()
         Return Enumerable.Range(seed, size).Select(Function(i) CByte(i Mod 251)).ToArray()

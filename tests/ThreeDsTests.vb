@@ -1,20 +1,5 @@
-Imports System.Threading.Tasks
-
 ''' <summary>The Extract 3DS and Rebuild 3DS tabs and the banner, logo and patch jobs of the More tab.</summary>
 Public Class ThreeDsTests
-    ''' <summary>Clicks a "Show advanced options..." link, types the names into the boxes of the window it opens and presses OK.</summary>
-    Private Shared Sub Advanced(ui As Ui, link As LinkLabel, ParamArray names As (box As String, text As String)())
-        Dim click = Task.Run(Sub() ui.Click(link))
-        ' The window is shown and hidden once before it is shown for the answer.
-        ui.WaitFor(Function() Global.MileTra.My.MyProject.Forms.OptionsWindow.Modal)
-        Dim w = ui.Run(Function() Global.MileTra.My.MyProject.Forms.OptionsWindow)
-        For Each n In names
-            ui.Type(w.Controls.Find(n.box, True)(0), n.text)
-        Next
-        ui.Click(w.Button1)
-        click.Wait()
-    End Sub
-
     ''' <summary>Types a name into Rebuild 3DS's Add box, with the partition number when asked.</summary>
     Private Shared Sub Add(ui As Ui, ParamArray answers As String())
         ui.Answer(answers)
@@ -23,7 +8,7 @@ Public Class ThreeDsTests
 
     <Fact>
     Public Sub ExtractWritesTheCheckedPartitionsUnderTheAdvancedNames()
-        Dim dir = NewFolder(), other = NewFolder()
+        Dim dir = Ui.NewFolder(), other = Ui.NewFolder()
         Dim image = Path.Combine(dir, "game.3ds")
         File.WriteAllBytes(image, Cci((0, Bytes(&H400, 1)), (1, Bytes(&H200, 2)), (7, Bytes(&H200, 3))))
         Using ui As New Ui()
@@ -36,7 +21,7 @@ Public Class ThreeDsTests
                        Next
                    End Sub)
             ui.Click(f.Button34)
-            Advanced(ui, f.LinkLabel2, ("ComboBox1", "h.bin"), ("ComboBox9", "zero.bin"), ("ComboBox11", "one.bin"), ("ComboBox16", "seven.bin"))
+            ui.Advanced(f.LinkLabel2, ("ComboBox1", "h.bin"), ("ComboBox9", "zero.bin"), ("ComboBox11", "one.bin"), ("ComboBox16", "seven.bin"))
             ui.Run(Sub() f.part1.SetItemChecked(0, True))
             ui.Run(Sub() f.part1.SetItemChecked(2, True))
             ui.Type(f.TextBox19, other)
@@ -52,7 +37,7 @@ Public Class ThreeDsTests
     ''' <summary>Extract 3DS beside the file under the default names, then Rebuild 3DS from them, gives the image back.</summary>
     <Fact>
     Public Sub ExtractThenRebuildGivesTheSameImage()
-        Dim dir = NewFolder()
+        Dim dir = Ui.NewFolder()
         Dim image = Cci((0, Bytes(&H600, 1)), (1, Bytes(&H200, 2)), (2, Bytes(&H400, 4)), (6, Bytes(&H200, 5)))
         File.WriteAllBytes(Path.Combine(dir, "game.3ds"), image)
         Using ui As New Ui()
@@ -72,7 +57,7 @@ Public Class ThreeDsTests
 
     <Fact>
     Public Sub RebuildAddsRemovesAndUsesTheAdvancedHeaderName()
-        Dim dir = NewFolder()
+        Dim dir = Ui.NewFolder()
         File.WriteAllBytes(Path.Combine(dir, "game.cxi"), Bytes(&H400, 1))
         File.WriteAllBytes(Path.Combine(dir, "extra.cfa"), Bytes(&H300, 2))
         Dim header = Cci()
@@ -107,7 +92,7 @@ Public Class ThreeDsTests
             ' No ncsdheader.bin in the folder: the tool's error is shown.
             ui.Click(f.Button45)
             Assert.StartsWith("ERROR: open header file ncsdheader.bin", ui.Shown.Last())
-            Advanced(ui, f.LinkLabel3, ("ComboBox1", "custom.bin"))
+            ui.Advanced(f.LinkLabel3, ("ComboBox1", "custom.bin"))
             ui.Click(f.Button45)
             Assert.Equal("Done!", ui.Shown.Last())
             Assert.Empty(ui.Unanswered)
@@ -123,7 +108,7 @@ Public Class ThreeDsTests
 
     <Fact>
     Public Sub BannerExtractsAndRebuildsBesideOrWhereChosen()
-        Dim dir = NewFolder(), other = NewFolder()
+        Dim dir = Ui.NewFolder(), other = Ui.NewFolder()
         Dim bnr = Path.Combine(dir, "banner.bnr")
         Dim banner = ThreeDsData.Banner((0, Block("CGFX", &H40, 1)), (5, Block("CGFX", &H24, 2)), (14, Block("CWAV", &H30, 3)))
         File.WriteAllBytes(bnr, banner)
@@ -152,7 +137,7 @@ Public Class ThreeDsTests
 
     <Fact>
     Public Sub LogoDecompressesAndRecompresses()
-        Dim dir = NewFolder()
+        Dim dir = Ui.NewFolder()
         Dim lz = Path.Combine(dir, "logo.bcma.lz"), bcma = Path.Combine(dir, "logo.bcma")
         File.WriteAllBytes(lz, Lz11)
         Using ui As New Ui()
@@ -180,7 +165,7 @@ Public Class ThreeDsTests
 
     <Fact>
     Public Sub PatchFileIsAppliedInPlace()
-        Dim dir = NewFolder()
+        Dim dir = Ui.NewFolder()
         Dim target = Path.Combine(dir, "code.bin"), ips = Path.Combine(dir, "fix.ips")
         File.WriteAllText(target, "0123456789")
         File.WriteAllBytes(ips, ThreeDsData.Ips)
@@ -196,7 +181,7 @@ Public Class ThreeDsTests
     ''' <summary>Cancel at each question of the More tab's jobs: the form is enabled again and nothing is written.</summary>
     <Fact>
     Public Sub CancelAtEachQuestionWritesNothing()
-        Dim dir = NewFolder()
+        Dim dir = Ui.NewFolder()
         Dim bnr = Path.Combine(dir, "banner.bnr")
         File.WriteAllBytes(bnr, ThreeDsData.Banner((0, Block("CGFX", 8, 1)), (14, Block("CWAV", 8, 2))))
         Using ui As New Ui()

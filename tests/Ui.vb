@@ -187,6 +187,27 @@ Public NotInheritable Class Ui
         Loop
     End Sub
 
+    ''' <summary>A new empty folder under the temp folder, with a space in its name.</summary>
+    Public Shared Function NewFolder() As String
+        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "miletra test-" & Guid.NewGuid().ToString("N").Substring(0, 8))).FullName
+    End Function
+
+    ''' <summary>
+    ''' Clicks a "Show advanced options..." link, types the names into the boxes of the options
+    ''' window it opens and presses OK.
+    ''' </summary>
+    Public Sub Advanced(link As LinkLabel, ParamArray names As (box As String, text As String)())
+        Dim clicked = Tasks.Task.Run(Sub() Click(link))
+        ' The window is shown and hidden once before it is shown for the answer.
+        WaitFor(Function() Global.MileTra.My.MyProject.Forms.OptionsWindow.Modal)
+        Dim w = Run(Function() Global.MileTra.My.MyProject.Forms.OptionsWindow)
+        For Each n In names
+            Type(w.Controls.Find(n.box, True)(0), n.text)
+        Next
+        Click(w.Button1)
+        clicked.Wait()
+    End Sub
+
     ''' <summary>Waits up to seconds for a file or folder to appear.</summary>
     Public Shared Sub WaitForPath(path As String, Optional seconds As Integer = 60)
         Dim deadline = Date.Now.AddSeconds(seconds)
