@@ -3,10 +3,8 @@ Partial Public Class MileTra
     Inherits System.Windows.Forms.Form
 
     Sub e3ds(size)
-        ' Show then Hide loads the form and its controls before resizew and modechange change
-        ' them. ShowDialog then blocks until the user closes it.
-        OptionsWindow.Show()
-        OptionsWindow.Hide()
+        ' resizew and modechange change the window before ShowDialog loads it, which blocks until
+        ' the user closes it.
         ' Only "smallsize" gives the short layout; any other value, including Nothing, gives the
         ' tall one.
         If size = "smallsize" Then
@@ -52,8 +50,6 @@ Partial Public Class MileTra
         OptionsWindow.Close()
     End Sub
     Sub ncch(value As String)
-        OptionsWindow.Show()
-        OptionsWindow.Hide()
         OptionsWindow.resizew(465, 299)
         OptionsWindow.modechange("ncch")
         ' Any value other than "folder", including Nothing, selects file mode.

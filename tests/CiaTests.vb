@@ -84,6 +84,7 @@ Public Class CiaTests
             ui.Run(Sub() f.ExtractCB.Checked = True)
             ui.Type(f.TextBox12, Path.Combine(dir, "new.cia"))
             ui.Type(f.TextBox13, out)
+            ui.Click(f.LinkLabel1)
             ui.Click(f.TMD)
             ui.Click(f.Button17)
             Dim files = Saved(out, "contents.0000.00000000", "contents.0001.00000001", "contents.0002.00000002", "tmd.bin")

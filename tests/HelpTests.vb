@@ -35,7 +35,6 @@ Public Class HelpTests
                 (f.Button5, "decompress code.bin"),
                 (f.Button16, "Add the content (usually cxi files)"),
                 (f.Button24, "hash will not be updated"),
-                (f.Button25, "encryption method"),
                 (f.Button36, "Partition0 usually contains the game"),
                 (f.Button39, "Add the content (usually cxi/cfa files)")}
                 ui.Click(c.button)

@@ -194,17 +194,22 @@ Public NotInheritable Class Ui
 
     ''' <summary>
     ''' Clicks a "Show advanced options..." link, types the names into the boxes of the options
-    ''' window it opens and presses OK.
+    ''' window it opens and presses OK. Where the user could not, the window is closed, so that it
+    ''' holds no later test's form, and the call fails.
     ''' </summary>
     Public Sub Advanced(link As LinkLabel, ParamArray names As (box As String, text As String)())
         Dim clicked = Tasks.Task.Run(Sub() Click(link))
-        ' The window is shown and hidden once before it is shown for the answer.
         WaitFor(Function() Global.MileTra.My.MyProject.Forms.OptionsWindow.Modal)
         Dim w = Run(Function() Global.MileTra.My.MyProject.Forms.OptionsWindow)
-        For Each n In names
-            Type(w.Controls.Find(n.box, True)(0), n.text)
-        Next
-        Click(w.Button1)
+        Try
+            For Each n In names
+                Type(w.Controls.Find(n.box, True)(0), n.text)
+            Next
+            Click(w.Button1)
+        Catch
+            Run(Sub() w.DialogResult = DialogResult.Cancel)
+            Throw
+        End Try
         clicked.Wait()
     End Sub
 
@@ -218,24 +223,39 @@ Public NotInheritable Class Ui
         Thread.Sleep(300)
     End Sub
 
-    ''' <summary>Sets a control's text, raising its TextChanged as typing would.</summary>
+    ''' <summary>
+    ''' Sets a control's text, raising its TextChanged as typing would, once the tabs that hold it
+    ''' are selected; fails when the user could not type into it.
+    ''' </summary>
     Public Sub Type(box As Control, text As String)
-        Run(Sub() box.Text = text)
+        Run(Sub()
+                If Not Reach(box) Then Throw New InvalidOperationException(box.Name & " is not visible and enabled")
+                box.Text = text
+            End Sub)
     End Sub
+
+    ''' <summary>Selects the tabs that hold the control and tells whether it is visible and enabled.</summary>
+    Private Shared Function Reach(control As Control) As Boolean
+        Dim p = control.Parent
+        Do Until p Is Nothing
+            If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = CType(p, TabPage)
+            p = p.Parent
+        Loop
+        Return control.Visible AndAlso control.Enabled
+    End Function
 
     ''' <summary>
     ''' Selects the tabs that hold the control, clicks it and waits until its handler, the dialogs it
-    ''' opened and any job it started are over and the form is enabled again.
+    ''' opened and any job it started are over and the form is enabled again. Fails when the user
+    ''' could not click it.
     ''' </summary>
     Public Sub Click(control As Control, Optional seconds As Integer = 120)
         Dim done As New ManualResetEventSlim()
+        Dim reached As Boolean
         Form.BeginInvoke(Sub()
                              Try
-                                 Dim p = control.Parent
-                                 Do Until p Is Nothing
-                                     If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = CType(p, TabPage)
-                                     p = p.Parent
-                                 Loop
+                                 reached = Reach(control)
+                                 If Not reached Then Return
                                  If TypeOf control Is LinkLabel Then
                                      ' A link answers a click on its link, not on the label.
                                      GetType(LinkLabel).GetMethod("OnLinkClicked", Hidden).Invoke(control, New Object() {New LinkLabelLinkClickedEventArgs(CType(control, LinkLabel).Links(0))})
@@ -247,6 +267,7 @@ Public NotInheritable Class Ui
                              End Try
                          End Sub)
         If Not done.Wait(seconds * 1000) Then Throw New TimeoutException("click did not return; shown: " & String.Join(" | ", Shown))
+        If Not reached Then Throw New InvalidOperationException(control.Name & " is not visible and enabled")
         WaitIdle(seconds)
     End Sub
 
