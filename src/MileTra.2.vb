@@ -459,10 +459,11 @@ Partial Public Class MileTra
     Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         If CiaR.SelectedIndex > 0 Then
             Dim ss2 = CiaR.SelectedIndex - 1
-            ' The copy goes one slot up, which pushes the original down one place. For example,
-            ' [a,b,c] with c selected becomes [a,c,b,c] before the original at the end is removed.
+            ' The copy goes one slot up, which pushes the original down one place, two below the
+            ' copy. For example, [a,b,c] with c selected becomes [a,c,b,c] before the original at
+            ' the end is removed.
             CiaR.Items.Insert(ss2, CiaR.SelectedItem)
-            CiaR.Items.RemoveAt(CiaR.SelectedIndex)
+            CiaR.Items.RemoveAt(ss2 + 2)
             CiaR.SelectedIndex = ss2
         End If
         RebuildIndex()

@@ -65,6 +65,7 @@ Public Class CiaTests
             Next
             ui.Run(Sub() f.CiaR.SelectedIndex = 2)
             ui.Click(f.Button14)
+            Assert.Equal({"a.cxi", "c.cfa", "b.cfa"}, ui.Run(Function() f.CiaR.Items.Cast(Of String)().ToArray()))
             ui.Run(Sub() f.CiaR.SelectedIndex = 0)
             ui.Click(f.Button15)
             ui.Run(Sub() f.CiaR.SelectedIndex = 2)
