@@ -608,8 +608,12 @@ Partial Public Class MileTra
                                      End Try
                                      ' hacbuild then builds the XCI from the unpacked folder, e.g.
                                      ' -p"C:\games\grtguitmp" -o"C:\games\a.xci". The folder has no
-                                     ' trailing backslash, which would escape its closing quote.
-                                     EndJob(ToolErrors(Application.UserAppDataPath & "\hacbuild.exe", "-p" & """" & filepath.DirectoryName & "\grtguitmp" & """" & " -o" & """" & SecondFilename & """", "", Nothing), "Converted the NSP to " & SecondFilename)
+                                     ' trailing backslash, which would escape its closing quote. The
+                                     ' folder is removed before the result is shown, so that each
+                                     ' conversion starts from an empty one.
+                                     Dim errors As String = ToolErrors(Application.UserAppDataPath & "\hacbuild.exe", "-p" & """" & filepath.DirectoryName & "\grtguitmp" & """" & " -o" & """" & SecondFilename & """", "", Nothing)
+                                     If Directory.Exists(filepath.DirectoryName & "\grtguitmp") Then Directory.Delete(filepath.DirectoryName & "\grtguitmp", True)
+                                     EndJob(errors, "Converted the NSP to " & SecondFilename)
                                  End Sub)
                     T.Start()
                 End If

@@ -173,6 +173,15 @@ Public Class SwitchTests
             ui.Type(f.TextBox28, dir & "\back")
             ui.Click(f.Xciextract)
             AssertFiles(dir & "/back/secure", NspFiles())
+            ' A second NSP from the same folder: its XCI holds its own files alone.
+            Dim second = Written(("second.nsp", Pack("PFS0", ("hello.txt", Hello))))(0)
+            ui.Answer("OK", second, dir & "/second")
+            ui.Click(f.Button55)
+            Assert.False(Directory.Exists(dir & "/grtguitmp"))
+            ui.Type(f.TextBox27, dir & "/second.xci")
+            ui.Type(f.TextBox28, dir & "\back2")
+            ui.Click(f.Xciextract)
+            Assert.Equal({"hello.txt"}, Directory.GetFiles(dir & "/back2/secure").Select(Function(n) Path.GetFileName(n)))
         End Using
     End Sub
 
