@@ -31,6 +31,7 @@ Partial Public Class MileTra
     ''' </summary>
     Dim UseExternalPathNCCH = False
     Dim UseExternalPathCia = False
+    Dim UseExternalPathMakerom = False
     Dim UseExternalPathNSP = False
     ''' <summary>
     ''' This holds the makerom content arguments and is kept in step with CiaR by RebuildIndex.
@@ -274,10 +275,10 @@ Partial Public Class MileTra
             UseExternalPathNCCH = True
         End If
         If File.Exists(Application.StartupPath & "\makerom.exe") Then
-            UseExternalPathCia = True
+            UseExternalPathMakerom = True
         End If
-        ' Either makerom or ctrtool beside the program sets this one flag, and the flag then skips
-        ' extracting both of them.
+        ' makerom and ctrtool each have a flag of their own, so the one that is not beside the
+        ' program is still extracted.
         If File.Exists(Application.StartupPath & "\ctrtool.exe") Then
             UseExternalPathCia = True
         End If
@@ -290,7 +291,7 @@ Partial Public Class MileTra
             If UseExternalPathCia = False Then
                 File.WriteAllBytes(Application.UserAppDataPath & "\ctrtool.exe", My.Resources.ctrtool)
             End If
-            If UseExternalPathCia = False Then
+            If UseExternalPathMakerom = False Then
                 File.WriteAllBytes(Application.UserAppDataPath & "\makerom.exe", My.Resources.makerom)
             End If
             If UseExternalPathNCCH = False Then
@@ -308,14 +309,14 @@ Partial Public Class MileTra
             File.WriteAllBytes(Application.UserAppDataPath & "\DebugPaste.exe", My.Resources.DebugPaste)
             File.WriteAllBytes(Application.UserAppDataPath & "\hacbuild.exe", My.Resources.hacbuild)
             File.WriteAllText(Application.UserAppDataPath & "\game_info_preset.ini", My.Resources.game_info_preset)
+            File.WriteAllBytes(Application.UserAppDataPath & "\tf.exe", My.Resources.tf)
         Catch ex As Exception
                 ' If any bundled tool cannot be written, the program closes instead of running
-                ' without it.
+                ' without it. Application.Exit does not end Load, so Load returns here.
                 MsgBox("MileTra failed to start.", vbCritical)
                 Application.Exit()
+                Exit Sub
         End Try
-        ' This write is outside the Try, so a failure here does not show the startup message.
-        File.WriteAllBytes(Application.UserAppDataPath & "\tf.exe", My.Resources.tf)
         ImportKeys.Location = New Point(316, 48)
     End Sub
 
@@ -389,8 +390,9 @@ Partial Public Class MileTra
             command = "-f cia -o " & Chr(34) & TextBox8.Text.Replace(Chr(34), "") & Chr(34) & " -target p -ignoresign"
             For Each item In CxiCiaDatabase
                 ' Each item is "name:index:index" and is appended in list order, which is the
-                ' order makerom receives the content.
-                command = command & " -content " & item
+                ' order makerom receives the content. It is quoted, so a name with spaces stays
+                ' one argument.
+                command = command & " -content " & Chr(34) & item & Chr(34)
             Next
             ' The version boxes are optional; only the filled ones reach makerom.
             If Not String.IsNullOrEmpty(versionctextbox.Text) Then command = command & " -ver " & versionctextbox.Text
@@ -405,7 +407,7 @@ Partial Public Class MileTra
         Dim task1 As New Task(Sub()
                                   Dim myProcess As New Process()
                                   Dim ThreeDstoolcommand As String
-                                  If UseExternalPathCia = True Then
+                                  If UseExternalPathMakerom = True Then
                                       ThreeDstoolcommand = Application.StartupPath & "\makerom.exe"
                                   Else
                                       ThreeDstoolcommand = Application.UserAppDataPath & "\makerom.exe"

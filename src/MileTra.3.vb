@@ -338,6 +338,7 @@ Partial Public Class MileTra
                     Application.Exit()
                     Exit Sub
                 End Try
+                prc.Dispose()
                 ' Success depends only on the absence of ERROR lines, not on the exit code.
                 If String.IsNullOrEmpty(extracterror) = False Then
                     MsgBox(extracterror, MsgBoxStyle.Critical)
@@ -442,6 +443,7 @@ Partial Public Class MileTra
                     Application.Exit()
                     Exit Sub
                 End Try
+                prc.Dispose()
                 If MsgBox("Decompress code.bin also?", MsgBoxStyle.OkCancel + MsgBoxStyle.Information) = MsgBoxResult.Ok Then
                     ' Shell returns without waiting, so the completion message below can appear
                     ' before decompression ends. The output goes next to code.bin as
@@ -501,6 +503,9 @@ Partial Public Class MileTra
                     Me.Enabled = True
                     Exit Sub
                 End Try
+                ' Standard error is drained alongside, so neither pipe can fill while the other is
+                ' read.
+                Dim errorRead = prc.StandardError.ReadToEndAsync()
                 Dim extracterror As String = ""
                 Dim stdOutput() As String
                 Try
@@ -513,7 +518,7 @@ Partial Public Class MileTra
                 End Try
                 Dim errorOutput() As String
                 Try
-                    errorOutput = prc.StandardError.ReadToEnd.Split(vbLf)
+                    errorOutput = errorRead.Result.Split(vbLf)
                     For Each name As String In errorOutput
                         LogWindow.LogAdd(name & Environment.NewLine)
                         If name.StartsWith("error:") Then
@@ -530,6 +535,7 @@ Partial Public Class MileTra
                     Application.Exit()
                     Exit Sub
                 End Try
+                prc.Dispose()
                 If String.IsNullOrEmpty(extracterror) = False Then
                     ' This known message is mapped to a plainer explanation; both boxes are shown
                     ' in turn.

@@ -41,9 +41,9 @@ Partial Public Class MileTra
                     LogWindow.Hide()
                 End If
                 Dim FilePathS As String
-                ' The tool lives next to the executable when the flag is True, otherwise in the
+                ' The tool lives next to the executable when its flag is True, otherwise in the
                 ' per-user application data folder.
-                If UseExternalPathNCCH = True Then
+                If UseExternalPathCia = True Then
                     FilePathS = Application.StartupPath + "\ctrtool.exe"
                 Else
                     FilePathS = Application.UserAppDataPath + "\ctrtool.exe"
@@ -71,13 +71,16 @@ Partial Public Class MileTra
                     Me.Enabled = True
                     Exit Sub
                 End Try
+                ' Standard error is drained alongside, so neither pipe can fill while the other is
+                ' read.
+                Dim errorRead = cp.StandardError.ReadToEndAsync()
 
                 Try
                     ' Read all output before WaitForExit. If the tool fills the redirected pipe
                     ' while this thread is waiting, both sides block. Output is split on LF only,
                     ' so pieces may keep a trailing CR; the StartsWith check below still matches.
-                    ' ctrtool's "error:" lines come on standard error, read after standard output.
-                    Dim Log2 As String() = (cp.StandardOutput.ReadToEnd() & cp.StandardError.ReadToEnd()).Split(Chr(10))
+                    ' ctrtool's "error:" lines come on standard error, logged after standard output.
+                    Dim Log2 As String() = (cp.StandardOutput.ReadToEnd() & errorRead.Result).Split(Chr(10))
                     For Each q As String In Log2
                         LogWindow.LogAdd(q & Environment.NewLine)
                         If q.StartsWith("error:") Then
@@ -94,6 +97,7 @@ Partial Public Class MileTra
                     Application.Exit()
                     Exit Sub
                 End Try
+                cp.Dispose()
 
 
                 ' Failure is judged only from output lines starting with "error:". Those lines are
@@ -128,8 +132,8 @@ Partial Public Class MileTra
         Me.Enabled = False
         Me.Cursor = Cursors.WaitCursor
         Dim FilePathS As String
-        ' This handler picks the tool location from UseExternalPathCia, while the other handlers
-        ' use UseExternalPathNCCH.
+        ' ctrtool's location comes from UseExternalPathCia, here and for FIRM, while the 3dstool
+        ' handlers use UseExternalPathNCCH.
         If UseExternalPathCia = True Then
             FilePathS = Application.StartupPath + "\ctrtool.exe"
         Else
@@ -152,6 +156,7 @@ Partial Public Class MileTra
                 Application.Exit()
             End If
             Me.Enabled = True
+            Me.Cursor = Cursors.Default
             Exit Sub
         End Try
 
@@ -458,8 +463,8 @@ Partial Public Class MileTra
             MsgBox("Invaild partition code!")
             Exit Sub
         End Try
-        ' Entry format is name-partition, for example "manual.cfa-1". It is split on '-' when the
-        ' build command is made, so file names must not contain '-'.
+        ' Entry format is name-partition, for example "manual.cfa-1". It is split at its last '-'
+        ' when the build command is made, so a file name may contain '-' too.
         Cfaindexes.Add(InputCfa & "-" & cfapart)
         Cfa3ds.Items.Add(InputCfa)
     End Sub
@@ -468,8 +473,8 @@ Partial Public Class MileTra
         Dim removedName As String = CStr(Cfa3ds.SelectedItem)
         If Not String.IsNullOrEmpty(removedName) Then
             ' Keeps Cfaindexes in step with the list box. The duplicate check on add means at most
-            ' one entry starts with this name and a dash.
-            Cfaindexes.RemoveAll(Function(entry) entry.StartsWith(removedName & "-"))
+            ' one entry holds this name before its last dash.
+            Cfaindexes.RemoveAll(Function(entry) entry.Substring(0, entry.LastIndexOf("-")) = removedName)
         End If
         Cfa3ds.Items.Remove(Cfa3ds.SelectedItem)
     End Sub
@@ -499,12 +504,12 @@ Partial Public Class MileTra
             ThreeDscommand = Application.UserAppDataPath + "\3dstool.exe"
         End If
         ' Partitions are emitted in the order they were added. For example, entries "game.cxi-0"
-        ' and "manual.cfa-1" give: -cvtf cci "out.3ds" --header "<header>" --not-pad -0 game.cxi
-        ' -1 manual.cfa. File names are passed bare, without the folder from TextBox21.
+        ' and "manual.cfa-1" give: -cvtf cci "out.3ds" --header "<header>" --not-pad -0 "game.cxi"
+        ' -1 "manual.cfa". File names are passed quoted, without the folder from TextBox21.
         command = "-cvtf cci """ & TextBox20.Text & """" & " --header """ + ncsdheaderfile + """ --not-pad"
         For Each i As String In Cfaindexes
-            Dim j As String() = i.Split("-"c)
-            command = command + " -" + j.GetValue(1) + " " + j.GetValue(0)
+            Dim j As String() = {i.Substring(0, i.LastIndexOf("-")), i.Substring(i.LastIndexOf("-") + 1)}
+            command = command + " -" + j.GetValue(1) + " """ + j.GetValue(0) + """"
         Next
         LogWindow.Clear()
         Me.Enabled = False

@@ -95,13 +95,15 @@ Partial Public Class MileTra
                              Catch ex As Exception
                                  ' The match is on the exact message text; any other wording falls
                                  ' to the branch that closes the application.
-                                 If (ex.Message = "The directory name is invalid") Then
-                                     MsgBox("Error: " & ex.Message, MsgBoxStyle.Critical)
-                                 Else
-                                     MsgBox("The app was not supposed to do this! Send this error to Alnefen: " & ex.Message & ex.StackTrace, MsgBoxStyle.Critical)
-                                     System.Windows.Forms.Application.Exit()
-                                 End If
-                                 Me.Enabled = True
+                                 Invoke(Sub()
+                                            If (ex.Message = "The directory name is invalid") Then
+                                                MsgBox("Error: " & ex.Message, MsgBoxStyle.Critical)
+                                            Else
+                                                MsgBox("The app was not supposed to do this! Send this error to Alnefen: " & ex.Message & ex.StackTrace, MsgBoxStyle.Critical)
+                                                System.Windows.Forms.Application.Exit()
+                                            End If
+                                            Me.Enabled = True
+                                        End Sub)
                                  Return
                              End Try
                              Dim Errors As String = ""
@@ -136,13 +138,15 @@ Partial Public Class MileTra
                              Try
                                  proc1.WaitForExit()
                              Catch ex As Exception
-                                 MsgBox("The app was not supposed to do this! Send this error to Alnefen: " & ex.Message & ex.StackTrace, MsgBoxStyle.Critical)
-                                 System.Windows.Forms.Application.Exit()
+                                 Invoke(Sub()
+                                            MsgBox("The app was not supposed to do this! Send this error to Alnefen: " & ex.Message & ex.StackTrace, MsgBoxStyle.Critical)
+                                            System.Windows.Forms.Application.Exit()
+                                        End Sub)
                                  Return
                              End Try
                              If Not String.IsNullOrEmpty(Errors) Then
                                  Invoke(Sub() LogWindow.Clear())
-                                 MsgBox(Errors, MsgBoxStyle.Critical)
+                                 Invoke(Sub() MsgBox(Errors, MsgBoxStyle.Critical))
                                  Invoke(Sub() Me.Enabled = True)
                                  Return
                              End If
@@ -224,7 +228,8 @@ Partial Public Class MileTra
         If MsgBox("This will show advanced info about the rom chosen.", MessageBoxButtons.OKCancel + MessageBoxIcon.Information) = MsgBoxResult.Ok Then
             If (OpenDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
                 ' Extensions are compared case-sensitively; .nsp maps to the pfs0 type and each
-                ' other ending maps to a type of the same name.
+                ' other ending maps to a type of the same name. Any other ending names no type.
+                command = ""
                 If OpenDialog.SafeFileName.EndsWith(".nca") Then
                     command = " --intype=nca"
                 End If
@@ -267,7 +272,7 @@ Partial Public Class MileTra
                 Me.Enabled = False
                 LogWindow.Show()
                 Dim apps As String
-                If UseExternalPathCia = True Then
+                If UseExternalPathNSP = True Then
                     apps = Application.StartupPath & "\hactool.exe"
                 Else
                     apps = Application.UserAppDataPath & "\hactool.exe"
@@ -294,9 +299,12 @@ Partial Public Class MileTra
                     Me.Enabled = True
                     Return
                 End Try
+                ' Standard error is drained alongside and logged after standard output, so
+                ' neither pipe can fill while the other is read.
+                Dim errorRead = proc2.StandardError.ReadToEndAsync()
                 Dim Errors As String = ""
                 Try
-                    For Each line As String In proc2.StandardOutput.ReadToEnd.Split(Chr(10))
+                    For Each line As String In (proc2.StandardOutput.ReadToEnd & errorRead.Result).Split(Chr(10))
                         LogWindow.LogAdd(line & NewLine)
                         If line.Contains("hactool (c) SciresM.") Then
                             Errors = "Not a switch file."
@@ -320,6 +328,7 @@ Partial Public Class MileTra
                     System.Windows.Forms.Application.Exit()
                     Return
                 End Try
+                proc2.Dispose()
                 If Not String.IsNullOrEmpty(Errors) Then
                     LogWindow.Clear()
                     MsgBox(Errors, MsgBoxStyle.Critical)
@@ -339,7 +348,7 @@ Partial Public Class MileTra
     Private Sub Button52_Click_1(sender As Object, e As EventArgs) Handles Button52.Click
         If MsgBox("This will extract other switch files not shown on the top tabs" & System.Environment.NewLine & System.Environment.NewLine & "Supported other formats: .romfs, .hfs0, .npdm, .pk11, .pk21, .ini11, .kip1, .nax0 and .keygen files.", MessageBoxButtons.OKCancel + MessageBoxIcon.Information) = MsgBoxResult.Ok Then
             If (OpenDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
-                command = command & "-x "
+                command = "-x "
                 ' NCA, XCI and NSP files are turned away here and pointed to their own tabs.
                 If OpenDialog.SafeFileName.EndsWith(".nca") Then
                     xcincansp("NCA")
@@ -418,7 +427,7 @@ Partial Public Class MileTra
             LogWindow.Hide()
         End If
         Dim apps As String
-        If UseExternalPathCia = True Then
+        If UseExternalPathNSP = True Then
             apps = Application.StartupPath & "\hactool.exe"
         Else
             apps = Application.UserAppDataPath & "\hactool.exe"
@@ -443,9 +452,12 @@ Partial Public Class MileTra
             Me.Enabled = True
             Return
         End Try
+        ' Standard error is drained alongside and logged after standard output, so neither pipe
+        ' can fill while the other is read.
+        Dim errorRead = proc2.StandardError.ReadToEndAsync()
         Dim Errors As String = ""
         Try
-            For Each line As String In proc2.StandardOutput.ReadToEnd.Split(Chr(10))
+            For Each line As String In (proc2.StandardOutput.ReadToEnd & errorRead.Result).Split(Chr(10))
                 LogWindow.LogAdd(line & NewLine)
                 If line.Contains("hactool (c) SciresM.") Then
                     Errors = "Not a switch file."
@@ -475,6 +487,7 @@ Partial Public Class MileTra
             System.Windows.Forms.Application.Exit()
             Return
         End Try
+        proc2.Dispose()
         ' Success is judged only from the output text; when no marker was seen the extraction is
         ' reported as successful.
         If Not String.IsNullOrEmpty(Errors) Then
@@ -555,9 +568,9 @@ Partial Public Class MileTra
                     End Try
                     LogWindow.Clear()
                     Me.Enabled = False
-                    ' This path always uses the copy of hactool under UserAppDataPath, whatever
-                    ' the external-path fields hold.
-                    Dim apps As String = Application.UserAppDataPath & "\hactool.exe"
+                    ' hactool is taken from beside the program when it was found there, as on the
+                    ' extract paths; hacbuild always comes from UserAppDataPath.
+                    Dim apps As String = If(UseExternalPathNSP = True, Application.StartupPath, Application.UserAppDataPath) & "\hactool.exe"
                     Dim prog As Integer = 0
                     Dim logoutput As String = ""
                     Dim ErrorString As String = ""
@@ -584,13 +597,15 @@ Partial Public Class MileTra
                                      Try
                                          proc1.Start()
                                      Catch ex As Exception
-                                         If (ex.Message = "The directory name is invalid") Then
-                                             MsgBox("Error: " & ex.Message, MsgBoxStyle.Critical)
-                                         Else
-                                             MsgBox("The app was not supposed to do this! Send this error to Alnefen: " & ex.Message & ex.StackTrace, MsgBoxStyle.Critical)
-                                             Application.Exit()
-                                         End If
-                                         Me.Enabled = True
+                                         Invoke(Sub()
+                                                    If (ex.Message = "The directory name is invalid") Then
+                                                        MsgBox("Error: " & ex.Message, MsgBoxStyle.Critical)
+                                                    Else
+                                                        MsgBox("The app was not supposed to do this! Send this error to Alnefen: " & ex.Message & ex.StackTrace, MsgBoxStyle.Critical)
+                                                        Application.Exit()
+                                                    End If
+                                                    Me.Enabled = True
+                                                End Sub)
                                          Return
                                      End Try
                                      Try
@@ -602,8 +617,10 @@ Partial Public Class MileTra
                                      Try
                                          proc1.WaitForExit()
                                      Catch ex As Exception
-                                         MsgBox("The app was not supposed to do this! Send this error to Alnefen: " & ex.Message & ex.StackTrace, MsgBoxStyle.Critical)
-                                         Application.Exit()
+                                         Invoke(Sub()
+                                                    MsgBox("The app was not supposed to do this! Send this error to Alnefen: " & ex.Message & ex.StackTrace, MsgBoxStyle.Critical)
+                                                    Application.Exit()
+                                                End Sub)
                                          Return
                                      End Try
                                      ' hacbuild then builds the XCI from the unpacked folder, e.g.

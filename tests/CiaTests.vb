@@ -32,8 +32,11 @@ Public Class CiaTests
             Assert.Equal(p.Contents(1), Saved(dir, "contents.0001.00000200")(0))
             ui.Type(f.TextBox12, Path.Combine(dir, "none.cia"))
             ui.Click(f.Button17)
+            ' A folder's path with its closing separator names no file.
+            ui.Type(f.TextBox12, dir & "\")
+            ui.Click(f.Button17)
             Assert.Equal({"Cia File Path cannot be empty!", "Extraction complete!", "Extraction complete!", "error: could not open input file!",
-                          "Cant find the cia file you specified, pleae make sure the cia path is correct and you have access to the file."}, ui.Shown)
+                          "Cant find the cia file you specified, pleae make sure the cia path is correct and you have access to the file.", "Invaild file."}, ui.Shown)
         End Using
     End Sub
 
@@ -45,7 +48,7 @@ Public Class CiaTests
     Public Sub RebuildCiaKeepsTheListOrderAndExtractGivesTheContentsBack()
         Dim dir = Ui.NewFolder(), out = Path.Combine(dir, "out")
         Directory.CreateDirectory(out)
-        For Each n In {"a.cxi", "b.cfa", "c.cfa"}
+        For Each n In {"a.cxi", "my b.cfa", "c.cfa"}
             File.WriteAllText(Path.Combine(dir, n), n)
         Next
         Using ui As New Ui()
@@ -59,20 +62,20 @@ Public Class CiaTests
             ui.Type(f.TextBox8, "new.cia")
             ui.Click(f.Button13)
             ui.Click(f.Button11)
-            ui.Answer("a.cxi", "x.cfa", "a.cxi", "b.cfa", "c.cfa")
+            ui.Answer("a.cxi", "x.cfa", "a.cxi", "my b.cfa", "c.cfa")
             For i = 1 To 5
                 ui.Click(f.Button10)
             Next
             ui.Run(Sub() f.CiaR.SelectedIndex = 2)
             ui.Click(f.Button14)
-            Assert.Equal({"a.cxi", "c.cfa", "b.cfa"}, ui.Run(Function() f.CiaR.Items.Cast(Of String)().ToArray()))
+            Assert.Equal({"a.cxi", "c.cfa", "my b.cfa"}, ui.Run(Function() f.CiaR.Items.Cast(Of String)().ToArray()))
             ui.Run(Sub() f.CiaR.SelectedIndex = 0)
             ui.Click(f.Button15)
             ui.Run(Sub() f.CiaR.SelectedIndex = 2)
             ui.Click(f.Button11)
             Assert.Equal({"c.cfa", "a.cxi"}, ui.Run(Function() f.CiaR.Items.Cast(Of String)().ToArray()))
             ui.Click(f.Button11)
-            ui.Answer("b.cfa")
+            ui.Answer("my b.cfa")
             ui.Click(f.Button10)
             ui.Type(f.TextBox9, "1")
             ui.Type(f.TextBox10, "2")
@@ -89,7 +92,7 @@ Public Class CiaTests
             ui.Click(f.TMD)
             ui.Click(f.Button17)
             Dim files = Saved(out, "contents.0000.00000000", "contents.0001.00000001", "contents.0002.00000002", "tmd.bin")
-            Assert.Equal({"c.cfa", "a.cxi", "b.cfa"}, files.Take(3).Select(Function(b) Encoding.ASCII.GetString(b)))
+            Assert.Equal({"c.cfa", "a.cxi", "my b.cfa"}, files.Take(3).Select(Function(b) Encoding.ASCII.GetString(b)))
             Assert.Equal((1 << 10) Or (2 << 4) Or 3, files(3)(&H140 + &H9C) * 256 + files(3)(&H140 + &H9D))
         End Using
     End Sub

@@ -59,7 +59,7 @@ Public Class ThreeDsTests
     Public Sub RebuildAddsRemovesAndUsesTheAdvancedHeaderName()
         Dim dir = Ui.NewFolder()
         File.WriteAllBytes(Path.Combine(dir, "game.cxi"), Bytes(&H400, 1))
-        File.WriteAllBytes(Path.Combine(dir, "extra.cfa"), Bytes(&H300, 2))
+        File.WriteAllBytes(Path.Combine(dir, "my extra-2.cfa"), Bytes(&H300, 2))
         Dim header = Cci()
         File.WriteAllBytes(Path.Combine(dir, "custom.bin"), header)
         Using ui As New Ui()
@@ -74,9 +74,9 @@ Public Class ThreeDsTests
             Add(ui, "missing.cfa")
             Add(ui, "game.cxi")
             Add(ui, "game.cxi")
-            Add(ui, "extra.cfa", "8")
-            Add(ui, "extra.cfa", "two")
-            Add(ui, "extra.cfa", "2")
+            Add(ui, "my extra-2.cfa", "8")
+            Add(ui, "my extra-2.cfa", "two")
+            Add(ui, "my extra-2.cfa", "2")
             Assert.Equal({"Path cannot be empty!", "You need to browse to the folder that contains your CXIs/CFAs!", "Output 3ds name cannot be empty!", "Content cannot be empty!",
                          "That cxi/cfa was not found in the folder you selected above!", "That item is already added!",
                          "Autodetect failed! Please type the partition number that this file is for!", "Invaild partition code!",
@@ -88,7 +88,7 @@ Public Class ThreeDsTests
             Assert.Equal(2, ui.Run(Function() f.Cfa3ds.Items.Count))
             ui.Run(Sub() f.Cfa3ds.SelectedItem = "game.cxi")
             ui.Click(f.Button42)
-            Assert.Equal({"extra.cfa"}, ui.Run(Function() f.Cfa3ds.Items.Cast(Of String)().ToArray()))
+            Assert.Equal({"my extra-2.cfa"}, ui.Run(Function() f.Cfa3ds.Items.Cast(Of String)().ToArray()))
             ' No ncsdheader.bin in the folder: the tool's error is shown.
             ui.Click(f.Button45)
             Assert.StartsWith("ERROR: open header file ncsdheader.bin", ui.Shown.Last())
