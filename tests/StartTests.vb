@@ -15,4 +15,19 @@ Public Class StartTests
             Assert.False(File.Exists(Path.Combine(folder, n)), n)
         Next
     End Sub
+
+    ''' <summary>A tool that cannot be written at start (tf.exe, here a folder's name) stops the start with a message.</summary>
+    <Fact>
+    Public Sub StartStopsWithAMessageWhenAToolCannotBeWritten()
+        Dim blocked = Path.Combine(Application.UserAppDataPath, "tf.exe")
+        Directory.CreateDirectory(blocked)
+        Try
+            Using ui As New Ui(waitForForm:=False)
+                Assert.True(ui.AppThread.Join(60000), "MileTra did not stop")
+                Assert.Equal({"MileTra failed to start."}, ui.Shown)
+            End Using
+        Finally
+            Directory.Delete(blocked)
+        End Try
+    End Sub
 End Class

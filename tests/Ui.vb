@@ -13,6 +13,8 @@ Public NotInheritable Class Ui
     Private Shared ReadOnly DialogForm As Type = GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic)
 
     Public ReadOnly Form As Global.MileTra.MileTra
+    ''' <summary>The thread the program runs on; it ends when the program does.</summary>
+    Public ReadOnly AppThread As Thread
     ''' <summary>The texts of the message boxes and input boxes shown, in order.</summary>
     Public ReadOnly Shown As New List(Of String)
     ''' <summary>Dialogs that asked for an answer when the script had none left (they were cancelled).</summary>
@@ -24,15 +26,17 @@ Public NotInheritable Class Ui
     Private ReadOnly open As New HashSet(Of Form)
     Private stopping As Boolean
 
-    Public Sub New()
+    ''' <summary>Starts MileTra and, unless told not to, waits until its window shows.</summary>
+    Public Sub New(Optional waitForForm As Boolean = True)
         ' The file dialogs fall back to the Desktop folder, which a fresh home lacks.
         Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop, Environment.SpecialFolderOption.DoNotVerify))
-        Dim appThread As New Thread(Sub() Call New Global.MileTra.My.MyApplication().Run(New String() {}))
-        appThread.SetApartmentState(ApartmentState.STA)
-        appThread.IsBackground = True
-        appThread.Start()
+        AppThread = New Thread(Sub() Call New Global.MileTra.My.MyApplication().Run(New String() {}))
+        AppThread.SetApartmentState(ApartmentState.STA)
+        AppThread.IsBackground = True
+        AppThread.Start()
         Dim poller As New Thread(AddressOf Poll) With {.IsBackground = True}
         poller.Start()
+        If Not waitForForm Then Return
         Dim deadline = Date.Now.AddSeconds(60)
         Do While Form Is Nothing
             Form = FindForm(Of Global.MileTra.MileTra)()
@@ -296,7 +300,12 @@ Public NotInheritable Class Ui
     ''' <summary>Closes MileTra as the user would and waits until its window is gone.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         Try
-            If Form.IsHandleCreated Then Form.BeginInvoke(Sub() Form.Close())
+            If Form Is Nothing Then
+                ' A start that stopped in Load leaves its window, never shown, among the open forms.
+                FindForm(Of Global.MileTra.MileTra)()?.Dispose()
+            ElseIf Form.IsHandleCreated Then
+                Form.BeginInvoke(Sub() Form.Close())
+            End If
             Dim deadline = Date.Now.AddSeconds(20)
             Do While FindForm(Of Global.MileTra.MileTra)() IsNot Nothing AndAlso Date.Now < deadline
                 Thread.Sleep(50)
