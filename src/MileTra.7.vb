@@ -145,9 +145,11 @@ Partial Public Class MileTra
                                  Return
                              End Try
                              If Not String.IsNullOrEmpty(Errors) Then
-                                 Invoke(Sub() LogWindow.Clear())
-                                 Invoke(Sub() MsgBox(Errors, MsgBoxStyle.Critical))
-                                 Invoke(Sub() Me.Enabled = True)
+                                 Invoke(Sub()
+                                            LogWindow.Clear()
+                                            MsgBox(Errors, MsgBoxStyle.Critical)
+                                            Me.Enabled = True
+                                        End Sub)
                                  Return
                              End If
                              Invoke(Sub() Me.Enabled = True)
