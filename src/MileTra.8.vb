@@ -1,4 +1,0 @@
-Partial Public Class MileTra
-    Inherits System.Windows.Forms.Form
-
-End Class
