@@ -1,8 +1,4 @@
-Imports System.ComponentModel
 Imports System.IO
-Imports System.IO.Path
-Imports System.IO.File
-Imports System.Runtime.InteropServices
 
 
 Partial Public Class MileTra

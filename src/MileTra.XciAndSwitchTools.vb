@@ -1,14 +1,5 @@
 Imports System.IO
-Imports System.Runtime
-Imports System.ComponentModel
-Imports System.Runtime.InteropServices
-Imports System.Collections.Generic
-Imports System.Threading.Tasks
-Imports System.Runtime.CompilerServices
 Imports System.Environment
-#If Not net35 Then
-Imports System.Reflection.Emit
-#End If
 Partial Public Class MileTra
     Inherits System.Windows.Forms.Form
 
