@@ -80,7 +80,7 @@ Partial Public Class MileTra
                     ' while this thread is waiting, both sides block. Output is split on LF only,
                     ' so pieces may keep a trailing CR; the StartsWith check below still matches.
                     ' ctrtool's "error:" lines come on standard error, logged after standard output.
-                    Dim Log2 As String() = (cp.StandardOutput.ReadToEnd() & errorRead.Result).Split(Chr(10))
+                    Dim Log2 As String() = (cp.StandardOutput.ReadToEnd() & errorRead.Result).Split(vbLf)
                     For Each q As String In Log2
                         LogWindow.LogAdd(q & Environment.NewLine)
                         If q.StartsWith("error:") Then
@@ -162,7 +162,7 @@ Partial Public Class MileTra
 
 
         Try
-            Dim Log2 As String() = cp.StandardOutput.ReadToEnd().Split(Chr(10))
+            Dim Log2 As String() = cp.StandardOutput.ReadToEnd().Split(vbLf)
             For Each q As String In Log2
                 If q.Contains("Partition 0") Then
                     part1.Items.Add("Partition0", True)
@@ -507,9 +507,9 @@ Partial Public Class MileTra
         ' and "manual.cfa-1" give: -cvtf cci "out.3ds" --header "<header>" --not-pad -0 "game.cxi"
         ' -1 "manual.cfa". File names are passed quoted, without the folder from TextBox21.
         command = "-cvtf cci """ & TextBox20.Text & """" & " --header """ + ncsdheaderfile + """ --not-pad"
-        For Each i As String In Cfaindexes
-            Dim j As String() = {i.Substring(0, i.LastIndexOf("-")), i.Substring(i.LastIndexOf("-") + 1)}
-            command = command + " -" + j.GetValue(1) + " """ + j.GetValue(0) + """"
+        For Each entry As String In Cfaindexes
+            Dim parts As String() = {entry.Substring(0, entry.LastIndexOf("-")), entry.Substring(entry.LastIndexOf("-") + 1)}
+            command = command + " -" + parts(1) + " """ + parts(0) + """"
         Next
         LogWindow.Clear()
         Me.Enabled = False

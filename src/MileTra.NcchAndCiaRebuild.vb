@@ -101,15 +101,15 @@ Partial Public Class MileTra
         Me.Enabled = False
         ' Any quotes the user typed are stripped before the path is wrapped in quotes, so a path
         ' with spaces stays one argument.
-        command = "-xvtf cxi " & Chr(34) & TextBox1.Text.Replace(Chr(34), "") & Chr(34)
+        command = "-xvtf cxi """ & TextBox1.Text.Replace("""", "") & """"
 
         ' The maximum is saved before it is adjusted below.
         progressmax = ProgressBar1.Maximum
         If ncchhe.Checked = True Then
-            command = command + " --header " + Chr(34) + ncchheaderfile + Chr(34)
+            command = command + " --header """ + ncchheaderfile + """"
         End If
         If exheadere.Checked = True Then
-            command = command + " --exh " + Chr(34) + exheaderfile + Chr(34)
+            command = command + " --exh """ + exheaderfile + """"
         End If
         If exefse.Checked = True Then
             ' These output names have no spaces, so they are passed without quotes.
@@ -119,10 +119,10 @@ Partial Public Class MileTra
             command = command & " --romfs " & "romfs.bin"
         End If
         If logoe.Checked = True Then
-            command = command + " --logo " + Chr(34) + logofile + Chr(34)
+            command = command + " --logo """ + logofile + """"
         End If
         If plaine.Checked = True Then
-            command = command + " --plain " + Chr(34) + plainfile + Chr(34)
+            command = command + " --plain """ + plainfile + """"
         End If
         Try
             If romfse.Checked = False Then
@@ -382,21 +382,18 @@ Partial Public Class MileTra
             Exit Sub
         End If
 
-        With Me
-            command = "-f cia -o " & Chr(34) & TextBox8.Text.Replace(Chr(34), "") & Chr(34) & " -target p -ignoresign"
-            For Each item In CxiCiaDatabase
-                ' Each item is "name:index:index" and is appended in list order, which is the
-                ' order makerom receives the content. It is quoted, so a name with spaces stays
-                ' one argument.
-                command = command & " -content " & Chr(34) & item & Chr(34)
-            Next
-            ' The version boxes are optional; only the filled ones reach makerom.
-            If Not String.IsNullOrEmpty(versionctextbox.Text) Then command = command & " -ver " & versionctextbox.Text
-            If Not String.IsNullOrEmpty(TextBox9.Text) Then command = command & " -major " & TextBox9.Text
-            If Not String.IsNullOrEmpty(TextBox10.Text) Then command = command & " -minor " & TextBox10.Text
-            If Not String.IsNullOrEmpty(TextBox11.Text) Then command = command & " -micro " & TextBox11.Text
-
-        End With
+        command = "-f cia -o """ & TextBox8.Text.Replace("""", "") & """ -target p -ignoresign"
+        For Each item In CxiCiaDatabase
+            ' Each item is "name:index:index" and is appended in list order, which is the
+            ' order makerom receives the content. It is quoted, so a name with spaces stays
+            ' one argument.
+            command = command & " -content """ & item & """"
+        Next
+        ' The version boxes are optional; only the filled ones reach makerom.
+        If Not String.IsNullOrEmpty(versionctextbox.Text) Then command = command & " -ver " & versionctextbox.Text
+        If Not String.IsNullOrEmpty(TextBox9.Text) Then command = command & " -major " & TextBox9.Text
+        If Not String.IsNullOrEmpty(TextBox10.Text) Then command = command & " -minor " & TextBox10.Text
+        If Not String.IsNullOrEmpty(TextBox11.Text) Then command = command & " -micro " & TextBox11.Text
 
         LogWindow.Clear()
         Me.Enabled = False
@@ -423,7 +420,7 @@ Partial Public Class MileTra
                                       ' All of stderr is read before WaitForExit so makerom cannot
                                       ' stall on a full pipe. Splitting on LF and joining the
                                       ' pieces drops the line breaks.
-                                      For Each s In myProcess.StandardError.ReadToEnd().Split(CChar(vbLf))
+                                      For Each s In myProcess.StandardError.ReadToEnd().Split(vbLf)
                                           n += s
                                       Next
                                   Catch ex As Exception

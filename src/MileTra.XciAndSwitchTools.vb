@@ -104,7 +104,7 @@ Partial Public Class MileTra
                                  ' Standard output is read to the end before waiting for exit, so
                                  ' the tool never blocks on a full output pipe. Splitting on line
                                  ' feed alone leaves a carriage return at the end of each line.
-                                 For Each line As String In proc1.StandardOutput.ReadToEnd.Split(Chr(10))
+                                 For Each line As String In proc1.StandardOutput.ReadToEnd.Split(vbLf)
                                      Invoke(Sub() LogWindow.LogAdd(line & NewLine))
                                      ' Either of these markers in the output is reported to the
                                      ' user as "Not a switch file."
@@ -168,10 +168,7 @@ Partial Public Class MileTra
     End Sub
 #End Region
     Private Sub ImportKeys_Click(sender As Object, e As EventArgs) Handles ImportKeys.Click
-        ' The MessageBoxButtons and MessageBoxIcon values add up to the same numbers as
-        ' MsgBoxStyle.OkCancel plus Question, and MsgBoxResult.Ok has the same value as the OK
-        ' result, so MsgBox accepts them.
-        If MsgBox("Do you want to import your switch keys file?", MessageBoxButtons.OKCancel + MessageBoxIcon.Question) = MsgBoxResult.Ok Then
+        If MsgBox("Do you want to import your switch keys file?", MsgBoxStyle.OkCancel + MsgBoxStyle.Question) = MsgBoxResult.Ok Then
             If (OpenDialog.ShowDialog() <> System.Windows.Forms.DialogResult.OK) Then
                 Return
             End If
@@ -186,23 +183,23 @@ Partial Public Class MileTra
                 File.Copy(OpenDialog.FileName, Environment.GetFolderPath(Environment.SpecialFolder.UserProfile) & "\.switch\prod.keys")
             Catch ex As Exception
                 If ex.Message.Contains("already exists") Then
-                    If MsgBox("Keys already exists, update it?", MessageBoxButtons.OKCancel + MessageBoxIcon.Question) = MsgBoxResult.Ok Then
+                    If MsgBox("Keys already exists, update it?", MsgBoxStyle.OkCancel + MsgBoxStyle.Question) = MsgBoxResult.Ok Then
                         Try
                             File.Copy(OpenDialog.FileName, Environment.GetFolderPath(Environment.SpecialFolder.UserProfile) & "\.switch\prod.keys", True)
                         Catch exc As Exception
                             ' A copy failure counts as low disk space only when the message says
                             ' so; every other failure is reported as a permission problem.
                             If exc.Message.Contains("not enough space") Then
-                                MsgBox("You are severely running out of disk space, please delete some files in order to import keys.", MessageBoxButtons.OK + MessageBoxIcon.Error)
+                                MsgBox("You are severely running out of disk space, please delete some files in order to import keys.", MsgBoxStyle.Critical)
                                 Return
                             End If
-                            MsgBox("Failed to add keys you may not have permission to access it.", MessageBoxButtons.OK + MessageBoxIcon.Error)
+                            MsgBox("Failed to add keys you may not have permission to access it.", MsgBoxStyle.Critical)
                             Return
                         End Try
                         MsgBox("Successfully added keys.")
                     End If
                 Else
-                    MsgBox("Failed to add keys you may not have permission to access it.", MessageBoxButtons.OK + MessageBoxIcon.Error)
+                    MsgBox("Failed to add keys you may not have permission to access it.", MsgBoxStyle.Critical)
                     Return
                 End If
             End Try
@@ -218,7 +215,7 @@ Partial Public Class MileTra
         End If
     End Sub
     Private Sub Gainfoswitch_Click(sender As Object, e As EventArgs) Handles gainfoswitch.Click
-        If MsgBox("This will show advanced info about the rom chosen.", MessageBoxButtons.OKCancel + MessageBoxIcon.Information) = MsgBoxResult.Ok Then
+        If MsgBox("This will show advanced info about the rom chosen.", MsgBoxStyle.OkCancel + MsgBoxStyle.Information) = MsgBoxResult.Ok Then
             If (OpenDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
                 ' Extensions are compared case-sensitively; .nsp maps to the pfs0 type and each
                 ' other ending maps to a type of the same name. Any other ending names no type.
@@ -297,7 +294,7 @@ Partial Public Class MileTra
                 Dim errorRead = proc2.StandardError.ReadToEndAsync()
                 Dim Errors As String = ""
                 Try
-                    For Each line As String In (proc2.StandardOutput.ReadToEnd & errorRead.Result).Split(Chr(10))
+                    For Each line As String In (proc2.StandardOutput.ReadToEnd & errorRead.Result).Split(vbLf)
                         LogWindow.LogAdd(line & NewLine)
                         If line.Contains("hactool (c) SciresM.") Then
                             Errors = "Not a switch file."
@@ -339,7 +336,7 @@ Partial Public Class MileTra
         End If
     End Sub
     Private Sub Button52_Click_1(sender As Object, e As EventArgs) Handles Button52.Click
-        If MsgBox("This will extract other switch files not shown on the top tabs" & System.Environment.NewLine & System.Environment.NewLine & "Supported other formats: .romfs, .hfs0, .npdm, .pk11, .pk21, .ini11, .kip1, .nax0 and .keygen files.", MessageBoxButtons.OKCancel + MessageBoxIcon.Information) = MsgBoxResult.Ok Then
+        If MsgBox("This will extract other switch files not shown on the top tabs" & System.Environment.NewLine & System.Environment.NewLine & "Supported other formats: .romfs, .hfs0, .npdm, .pk11, .pk21, .ini11, .kip1, .nax0 and .keygen files.", MsgBoxStyle.OkCancel + MsgBoxStyle.Information) = MsgBoxResult.Ok Then
             If (OpenDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
                 command = "-x "
                 ' NCA, XCI and NSP files are turned away here and pointed to their own tabs.
@@ -450,7 +447,7 @@ Partial Public Class MileTra
         Dim errorRead = proc2.StandardError.ReadToEndAsync()
         Dim Errors As String = ""
         Try
-            For Each line As String In (proc2.StandardOutput.ReadToEnd & errorRead.Result).Split(Chr(10))
+            For Each line As String In (proc2.StandardOutput.ReadToEnd & errorRead.Result).Split(vbLf)
                 LogWindow.LogAdd(line & NewLine)
                 If line.Contains("hactool (c) SciresM.") Then
                     Errors = "Not a switch file."
@@ -462,7 +459,7 @@ Partial Public Class MileTra
                 ' carriage return removed; a later "Not a switch file." assignment replaces
                 ' whatever was collected so far.
                 If line.Contains("Failed to open") Then
-                    Errors = Errors & line.Trim(Chr(13)) & System.Environment.NewLine
+                    Errors = Errors & line.Trim(vbCr) & System.Environment.NewLine
                 End If
                 If Not String.IsNullOrEmpty(Errors) Then
                     LogWindow.Clear()
@@ -536,7 +533,7 @@ Partial Public Class MileTra
         Activate()
     End Sub
     Private Sub Button55_Click(sender As Object, e As EventArgs) Handles Button55.Click
-        If MsgBox("This will convert a NSP To a XCI.", MessageBoxButtons.OKCancel + MessageBoxIcon.Information) = MsgBoxResult.Ok Then
+        If MsgBox("This will convert a NSP To a XCI.", MsgBoxStyle.OkCancel + MsgBoxStyle.Information) = MsgBoxResult.Ok Then
             If (OpenDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
                 If (SaveDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
                     Dim firstfilename As String = OpenDialog.FileName
@@ -602,7 +599,7 @@ Partial Public Class MileTra
                                          Return
                                      End Try
                                      Try
-                                         For Each line As String In proc1.StandardOutput.ReadToEnd.Split(Chr(10))
+                                         For Each line As String In proc1.StandardOutput.ReadToEnd.Split(vbLf)
                                              Invoke(Sub() LogWindow.LogAdd(line & NewLine))
                                          Next
                                      Catch

@@ -1,7 +1,7 @@
 Public Class OptionsWindow
     Public act1, act2, act3, act4, act5, act6, act7, act8, act9
     Public Sub resizew(ByVal x, ByVal y)
-        Me.Size = New Point(x, y)
+        Me.Size = New Size(x, y)
     End Sub
     Public Sub modechange(ByVal mode)
         ' Any other mode leaves visibility and texts unchanged.
@@ -97,7 +97,7 @@ Public Class OptionsWindow
             ComboBox10.Visible = False
             Label1.Location = Label1.Location + New Size(0, 20)
             ComboBox1.Location = ComboBox1.Location + New Size(0, 20)
-            extract3ds.Size = New Point(424, 70)
+            extract3ds.Size = New Size(424, 70)
         Else
             Label9.Visible = True
             ComboBox9.Visible = True
@@ -105,7 +105,7 @@ Public Class OptionsWindow
             ComboBox11.Visible = True
             Label10.Visible = True
             ComboBox10.Visible = True
-            extract3ds.Size = New Point(424, 256)
+            extract3ds.Size = New Size(424, 256)
         End If
     End Sub
 End Class
