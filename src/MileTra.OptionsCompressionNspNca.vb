@@ -109,8 +109,7 @@ Partial Public Class MileTra
     Sub Reload()
         ' Reset on every run so counts from earlier runs do not add up.
         ProgressBar2.Maximum = 100
-        Dim inter = 0
-        inter = 0
+        Dim invalid = 0
         If File.Exists(TextBox5.Text + "\" + ncchheaderfile) Then
             'set ncchhr
             ncchhr.Enabled = True
@@ -122,7 +121,7 @@ Partial Public Class MileTra
             ncchhr.Enabled = False
             ncchhr.Checked = False
             ncchhr.Text = "Ncchheader (not found)"
-            inter = 1
+            invalid = 1
         End If
         If File.Exists(TextBox5.Text + "\" + exheaderfile) Then
             exheaderr.Enabled = True
@@ -133,7 +132,7 @@ Partial Public Class MileTra
             exheaderr.Enabled = False
             exheaderr.Checked = False
             exheaderr.Text = "Exheader (not found)"
-            inter = 1
+            invalid = 1
         End If
         ' A rooted value is taken as a full path; otherwise it is relative to TextBox5. So "exefs"
         ' with TextBox5 = "D:\game" checks "D:\game\exefs".
@@ -149,7 +148,7 @@ Partial Public Class MileTra
                 exefsr.Enabled = False
                 exefsr.Checked = False
                 exefsr.Text = "Exefs (not found)"
-                inter = 1
+                invalid = 1
             End If
         Else
 
@@ -164,7 +163,7 @@ Partial Public Class MileTra
                 exefsr.Enabled = False
                 exefsr.Checked = False
                 exefsr.Text = "Exefs (not found)"
-                inter = 1
+                invalid = 1
             End If
         End If
         ' Same rule as the exefs box: a rooted path is a full path, otherwise the name is relative
@@ -234,7 +233,7 @@ Partial Public Class MileTra
             Next
 
         Catch ex As Exception
-            inter = 1
+            invalid = 1
         End Try
 
         Try
@@ -246,12 +245,12 @@ Partial Public Class MileTra
             Next
 
         Catch ex As Exception
-            inter = 1
+            invalid = 1
         End Try
         ' Only a missing ncch header, exheader or exefs folder, or a failed folder scan, sets
-        ' inter. Missing romfs, logo or plain items only uncheck their boxes and still allow
+        ' invalid. Missing romfs, logo or plain items only uncheck their boxes and still allow
         ' Button9.
-        If inter = 1 Then
+        If invalid = 1 Then
             ncchinvaild.Visible = True
             Button9.Enabled = False
 
@@ -406,9 +405,6 @@ Partial Public Class MileTra
             Me.Enabled = True
             Exit Sub
         End Try
-        Dim prog = 0
-        Dim errors = ""
-        Dim extracterror As String = ""
         If UseExternalPathNSP = True Then
             tool = Application.StartupPath & "\" & "hactool.exe"
         Else
@@ -431,7 +427,7 @@ Partial Public Class MileTra
 
         ' The form stays disabled when this method returns. Extraction runs on a Task, off the UI
         ' thread.
-        Dim mytask As New Task(Sub() extractnsplol(extractfile, prog, errors, tool, extracterror))
+        Dim mytask As New Task(Sub() extractnsptask(extractfile, tool))
         mytask.Start()
     End Sub
 
@@ -541,15 +537,13 @@ Partial Public Class MileTra
             Me.Enabled = True
         End Try
 
-        Dim prog = 0
         Dim tool As String
         If UseExternalPathNSP = True Then
             tool = Application.StartupPath & "\" & "hactool.exe"
         Else
             tool = Application.UserAppDataPath & "\" & "hactool.exe"
         End If
-        Dim prog2 = 0
-        Dim mytask2 As New Task(Sub() extractncalol(prog, folder, tool, prog2))
+        Dim mytask2 As New Task(Sub() extractncatask(tool))
         mytask2.Start()
 
     End Sub

@@ -58,7 +58,6 @@ Partial Public Class MileTra
             Else
                 LogWindow.Hide()
             End If
-            Dim progress As Integer = 0
             Dim apps As String
             ' These untyped fields hold Nothing until set, and Nothing compared with True is
             ' False, so by default the copy of hactool under UserAppDataPath is run.
@@ -71,9 +70,7 @@ Partial Public Class MileTra
             ' task either re-enables the form or closes the application.
             Dim T As Task
             T = New Task(Sub()
-                             Dim key As String = ""
                              Dim proc1 As New Process
-                             Dim errorc As String = ""
                              proc1.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                              proc1.StartInfo.FileName = apps
                              proc1.StartInfo.Arguments = command
@@ -561,9 +558,6 @@ Partial Public Class MileTra
                     ' hactool is taken from beside the program when it was found there, as on the
                     ' extract paths; hacbuild always comes from UserAppDataPath.
                     Dim apps As String = If(UseExternalPathNSP = True, Application.StartupPath, Application.UserAppDataPath) & "\hactool.exe"
-                    Dim prog As Integer = 0
-                    Dim logoutput As String = ""
-                    Dim ErrorString As String = ""
                     ' The package is first extracted into a grtguitmp folder beside it, e.g.
                     ' C:\games\a.nsp unpacks into C:\games\grtguitmp.
                     command = "-x --intype=pfs0 --outdir=" & """" & filepath.DirectoryName & "\grtguitmp" & """"
@@ -575,7 +569,6 @@ Partial Public Class MileTra
                     End If
                     Dim T As Task
                     T = New Task(Sub()
-                                     Dim key As String = ""
                                      Dim proc1 As New Process
                                      proc1.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                                      proc1.StartInfo.FileName = apps
