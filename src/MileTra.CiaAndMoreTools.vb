@@ -129,12 +129,12 @@ Partial Public Class MileTra
 
 
     Private Sub Button20_Click(sender As System.Object, e As System.EventArgs) Handles Button20.Click
-        Dim fileReader As IO.FileInfo
+        Dim info As IO.FileInfo
         ' Suggests a name in the same folder as the package, e.g. C:\roms\game.cia gives
         ' C:\roms\cert. An empty or invalid path throws, and the suggestion is cleared.
         Try
-            fileReader = My.Computer.FileSystem.GetFileInfo(TextBox12.Text)
-            SaveDialog.FileName = fileReader.DirectoryName + "\cert"
+            info = My.Computer.FileSystem.GetFileInfo(TextBox12.Text)
+            SaveDialog.FileName = info.DirectoryName + "\cert"
         Catch ex As Exception
             SaveDialog.FileName = ""
         End Try
@@ -160,10 +160,10 @@ Partial Public Class MileTra
     End Sub
 
     Private Sub Button21_Click(sender As System.Object, e As System.EventArgs) Handles Button21.Click
-        Dim fileReader As IO.FileInfo
+        Dim info As IO.FileInfo
         Try
-            fileReader = My.Computer.FileSystem.GetFileInfo(TextBox12.Text)
-            SaveDialog.FileName = fileReader.DirectoryName + "\ticket.bin"
+            info = My.Computer.FileSystem.GetFileInfo(TextBox12.Text)
+            SaveDialog.FileName = info.DirectoryName + "\ticket.bin"
         Catch ex As Exception
             SaveDialog.FileName = ""
         End Try
@@ -174,10 +174,10 @@ Partial Public Class MileTra
     End Sub
 
     Private Sub Button22_Click(sender As System.Object, e As System.EventArgs) Handles Button22.Click
-        Dim fileReader As IO.FileInfo
+        Dim info As IO.FileInfo
         Try
-            fileReader = My.Computer.FileSystem.GetFileInfo(TextBox12.Text)
-            SaveDialog.FileName = fileReader.DirectoryName + "\tmd.bin"
+            info = My.Computer.FileSystem.GetFileInfo(TextBox12.Text)
+            SaveDialog.FileName = info.DirectoryName + "\tmd.bin"
         Catch ex As Exception
             SaveDialog.FileName = ""
         End Try
@@ -188,10 +188,10 @@ Partial Public Class MileTra
     End Sub
 
     Private Sub Button23_Click(sender As System.Object, e As System.EventArgs) Handles Button23.Click
-        Dim fileReader As IO.FileInfo
+        Dim info As IO.FileInfo
         Try
-            fileReader = My.Computer.FileSystem.GetFileInfo(TextBox12.Text)
-            SaveDialog.FileName = fileReader.DirectoryName + "\meta"
+            info = My.Computer.FileSystem.GetFileInfo(TextBox12.Text)
+            SaveDialog.FileName = info.DirectoryName + "\meta"
         Catch ex As Exception
             SaveDialog.FileName = ""
         End Try
@@ -268,9 +268,9 @@ Partial Public Class MileTra
                     Me.Enabled = True
                     Exit Sub
                 Else
-                    Dim fileReader As IO.FileInfo
-                    fileReader = My.Computer.FileSystem.GetFileInfo(folderpath)
-                    folderpath = fileReader.DirectoryName
+                    Dim info As IO.FileInfo
+                    info = My.Computer.FileSystem.GetFileInfo(folderpath)
+                    folderpath = info.DirectoryName
                     command = command + " --romfs-dir """ + folderpath + "\romfs"""
                 End If
                 If logoutputmore.Checked = True Then
@@ -319,12 +319,12 @@ Partial Public Class MileTra
                     stdOutput = prc.StandardOutput.ReadToEnd.Split(vbLf)
 
 
-                    For Each name As String In stdOutput
-                        LogWindow.LogAdd(name & Environment.NewLine)
+                    For Each line As String In stdOutput
+                        LogWindow.LogAdd(line & Environment.NewLine)
                         ' The match is case-sensitive, and matching lines are joined with no
                         ' separator.
-                        If name.StartsWith("ERROR:") Then
-                            extracterror = extracterror + name
+                        If line.StartsWith("ERROR:") Then
+                            extracterror = extracterror + line
                         End If
 
                     Next
@@ -377,9 +377,9 @@ Partial Public Class MileTra
                     Me.Enabled = True
                     Exit Sub
                 Else
-                    Dim fileReader As IO.FileInfo
-                    fileReader = My.Computer.FileSystem.GetFileInfo(folderpath)
-                    folderpath = fileReader.DirectoryName
+                    Dim info As IO.FileInfo
+                    info = My.Computer.FileSystem.GetFileInfo(folderpath)
+                    folderpath = info.DirectoryName
                     command = command + " --header """ + folderpath + "\exefsheader.bin"""
                     ' The header path is built before exefs is appended, so in the default case
                     ' the header lands beside the exefs folder, not inside it. Example:
@@ -426,10 +426,10 @@ Partial Public Class MileTra
                     stdOutput = prc.StandardOutput.ReadToEnd.Split(vbLf)
 
 
-                    For Each name As String In stdOutput
-                        LogWindow.LogAdd(name & Environment.NewLine)
-                        If name.StartsWith("ERROR:") Then
-                            extracterror = extracterror + name
+                    For Each line As String In stdOutput
+                        LogWindow.LogAdd(line & Environment.NewLine)
+                        If line.StartsWith("ERROR:") Then
+                            extracterror = extracterror + line
                         End If
 
                     Next
@@ -510,8 +510,8 @@ Partial Public Class MileTra
                 Dim stdOutput() As String
                 Try
                     stdOutput = prc.StandardOutput.ReadToEnd.Split(vbLf)
-                    For Each name As String In stdOutput
-                        LogWindow.LogAdd(name & Environment.NewLine)
+                    For Each line As String In stdOutput
+                        LogWindow.LogAdd(line & Environment.NewLine)
                     Next
                 Catch ex As Exception
 
@@ -519,10 +519,10 @@ Partial Public Class MileTra
                 Dim errorOutput() As String
                 Try
                     errorOutput = errorRead.Result.Split(vbLf)
-                    For Each name As String In errorOutput
-                        LogWindow.LogAdd(name & Environment.NewLine)
-                        If name.StartsWith("error:") Then
-                            extracterror = extracterror + name
+                    For Each line As String In errorOutput
+                        LogWindow.LogAdd(line & Environment.NewLine)
+                        If line.StartsWith("error:") Then
+                            extracterror = extracterror + line
                         End If
                     Next
                 Catch ex As Exception

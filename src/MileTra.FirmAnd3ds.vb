@@ -12,14 +12,14 @@ Partial Public Class MileTra
                 ' The form stays disabled while the tool runs. Every exit path below must set
                 ' Enabled back to True.
                 Me.Enabled = False
-                Dim log As String = ""
+                Dim errors As String = ""
                 ' Quoted so that a path with spaces reaches the tool as one argument.
                 command = """" & OpenDialog.FileName & """"
                 Dim filepath As String = OpenDialog.FileName
                 ' Yes picks a custom output folder, No uses a FIRM-Files folder next to the input,
                 ' and Cancel aborts. Both abort paths re-enable the form.
-                Dim mCustomF = MsgBox("Would you like to specify a custom filename? If not the firm folder will be created in the same folder as the FIRM file.", MsgBoxStyle.YesNoCancel)
-                If mCustomF = MsgBoxResult.Yes Then
+                Dim answer = MsgBox("Would you like to specify a custom filename? If not the firm folder will be created in the same folder as the FIRM file.", MsgBoxStyle.YesNoCancel)
+                If answer = MsgBoxResult.Yes Then
                     FolderBrowserDialog1.Description = "Browse to where you want the FIRM Files created."
                     If FolderBrowserDialog1.ShowDialog = DialogResult.OK Then
                         filepath = FolderBrowserDialog1.SelectedPath
@@ -28,7 +28,7 @@ Partial Public Class MileTra
                         Me.Enabled = True
                         Exit Sub
                     End If
-                ElseIf mCustomF = MsgBoxResult.Cancel Then
+                ElseIf answer = MsgBoxResult.Cancel Then
                     Me.Enabled = True
                     Exit Sub
                 Else
@@ -40,17 +40,17 @@ Partial Public Class MileTra
                 Else
                     LogWindow.Hide()
                 End If
-                Dim FilePathS As String
+                Dim tool As String
                 ' The tool lives next to the executable when its flag is True, otherwise in the
                 ' per-user application data folder.
                 If UseExternalPathCia = True Then
-                    FilePathS = Application.StartupPath + "\ctrtool.exe"
+                    tool = Application.StartupPath + "\ctrtool.exe"
                 Else
-                    FilePathS = Application.UserAppDataPath + "\ctrtool.exe"
+                    tool = Application.UserAppDataPath + "\ctrtool.exe"
                 End If
                 Dim cp As New Process()
                 cp.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-                cp.StartInfo.FileName = FilePathS
+                cp.StartInfo.FileName = tool
                 cp.StartInfo.Arguments = command
                 ' UseShellExecute must be False for RedirectStandardOutput to be allowed.
                 cp.StartInfo.UseShellExecute = False
@@ -80,11 +80,11 @@ Partial Public Class MileTra
                     ' while this thread is waiting, both sides block. Output is split on LF only,
                     ' so pieces may keep a trailing CR; the StartsWith check below still matches.
                     ' ctrtool's "error:" lines come on standard error, logged after standard output.
-                    Dim Log2 As String() = (cp.StandardOutput.ReadToEnd() & errorRead.Result).Split(vbLf)
-                    For Each q As String In Log2
-                        LogWindow.LogAdd(q & Environment.NewLine)
-                        If q.StartsWith("error:") Then
-                            log = log & q
+                    Dim lines As String() = (cp.StandardOutput.ReadToEnd() & errorRead.Result).Split(vbLf)
+                    For Each line As String In lines
+                        LogWindow.LogAdd(line & Environment.NewLine)
+                        If line.StartsWith("error:") Then
+                            errors = errors & line
                         End If
                     Next
                 Catch
@@ -102,8 +102,8 @@ Partial Public Class MileTra
 
                 ' Failure is judged only from output lines starting with "error:". Those lines are
                 ' joined without separators into the message shown.
-                If Not String.IsNullOrEmpty(log) Then
-                    MsgBox(log, MsgBoxStyle.Critical)
+                If Not String.IsNullOrEmpty(errors) Then
+                    MsgBox(errors, MsgBoxStyle.Critical)
                     Me.Enabled = True
                     Exit Sub
                 End If
@@ -131,18 +131,18 @@ Partial Public Class MileTra
         part1.Items.Clear()
         Me.Enabled = False
         Me.Cursor = Cursors.WaitCursor
-        Dim FilePathS As String
+        Dim tool As String
         ' ctrtool's location comes from UseExternalPathCia, here and for FIRM, while the 3dstool
         ' handlers use UseExternalPathNCCH.
         If UseExternalPathCia = True Then
-            FilePathS = Application.StartupPath + "\ctrtool.exe"
+            tool = Application.StartupPath + "\ctrtool.exe"
         Else
-            FilePathS = Application.UserAppDataPath + "\ctrtool.exe"
+            tool = Application.UserAppDataPath + "\ctrtool.exe"
         End If
         Dim cp As New Process()
         cp.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
         cp.StartInfo.CreateNoWindow = True
-        cp.StartInfo.FileName = FilePathS
+        cp.StartInfo.FileName = tool
         cp.StartInfo.Arguments = command
         cp.StartInfo.UseShellExecute = False
         cp.StartInfo.RedirectStandardOutput = True
@@ -162,33 +162,33 @@ Partial Public Class MileTra
 
 
         Try
-            Dim Log2 As String() = cp.StandardOutput.ReadToEnd().Split(vbLf)
-            For Each q As String In Log2
-                If q.Contains("Partition 0") Then
+            Dim lines As String() = cp.StandardOutput.ReadToEnd().Split(vbLf)
+            For Each line As String In lines
+                If line.Contains("Partition 0") Then
                     part1.Items.Add("Partition0", True)
                 End If
-                If q.Contains("Partition 1") Then
+                If line.Contains("Partition 1") Then
                     part1.Items.Add("Partition1", True)
                 End If
-                If q.Contains("Partition 2") Then
+                If line.Contains("Partition 2") Then
                     part1.Items.Add("Partition2", True)
                 End If
-                If q.Contains("Partition 3") Then
+                If line.Contains("Partition 3") Then
                     part1.Items.Add("Partition3", True)
                 End If
-                If q.Contains("Partition 4") Then
+                If line.Contains("Partition 4") Then
                     part1.Items.Add("Partition4", True)
                 End If
-                If q.Contains("Partition 5") Then
+                If line.Contains("Partition 5") Then
                     part1.Items.Add("Partition5", True)
                 End If
-                If q.Contains("Partition 6") Then
+                If line.Contains("Partition 6") Then
                     part1.Items.Add("Partition6", True)
                 End If
-                If q.Contains("Partition 7") Then
+                If line.Contains("Partition 7") Then
                     part1.Items.Add("Partition7", True)
                 End If
-                If q.Contains("Unknown file") Then
+                If line.Contains("Unknown file") Then
                     MsgBox("Invaild or corrupted file chosen!", MsgBoxStyle.Critical)
                     ' Setting Text raises TextChanged again, so this handler runs once more with
                     ' an empty path.
@@ -287,20 +287,20 @@ Partial Public Class MileTra
     End Sub
 
     Private Sub Button38_Click(sender As Object, e As EventArgs) Handles Button38.Click
-        Dim FilePathS As String
-        Dim blzFilePath As String = ""
+        Dim tool As String
+        Dim folder As String = ""
         If UseExternalPathNCCH = True Then
-            FilePathS = Application.StartupPath + "\3dstool.exe"
+            tool = Application.StartupPath + "\3dstool.exe"
         Else
-            FilePathS = Application.UserAppDataPath + "\3dstool.exe"
+            tool = Application.UserAppDataPath + "\3dstool.exe"
         End If
         If MsgBox("This will decompress code.bin from a code.bin file.", MsgBoxStyle.OkCancel + MsgBoxStyle.Information) = MsgBoxResult.Ok Then
             If OpenDialog.ShowDialog = DialogResult.OK Then
-                blzFilePath = My.Computer.FileSystem.GetFileInfo(OpenDialog.FileName).DirectoryName
+                folder = My.Computer.FileSystem.GetFileInfo(OpenDialog.FileName).DirectoryName
                 ' Shell starts the tool and returns without waiting, so the next message appears
                 ' right after launch. The output is written as decompressed_code.bin in the input
                 ' file's folder.
-                Shell("""" & FilePathS & """ -uf """ & OpenDialog.FileName & """ --compress-type blz --compress-out """ & blzFilePath & "\decompressed_code.bin" & """")
+                Shell("""" & tool & """ -uf """ & OpenDialog.FileName & """ --compress-type blz --compress-out """ & folder & "\decompressed_code.bin" & """")
                 MsgBox("code.bin decompressed in same folder as original file.")
             End If
         End If

@@ -399,29 +399,29 @@ Partial Public Class MileTra
         Me.Enabled = False
         Dim task1 As New Task(Sub()
                                   Dim myProcess As New Process()
-                                  Dim ThreeDstoolcommand As String
+                                  Dim tool As String
                                   If UseExternalPathMakerom = True Then
-                                      ThreeDstoolcommand = Application.StartupPath & "\makerom.exe"
+                                      tool = Application.StartupPath & "\makerom.exe"
                                   Else
-                                      ThreeDstoolcommand = Application.UserAppDataPath & "\makerom.exe"
+                                      tool = Application.UserAppDataPath & "\makerom.exe"
                                   End If
                                   ' Content names are bare file names, so makerom resolves them,
                                   ' and the relative output name, against the CXI folder.
                                   myProcess.StartInfo.WorkingDirectory = TextBox7.Text
                                   myProcess.StartInfo.CreateNoWindow = True
                                   myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-                                  myProcess.StartInfo.FileName = ThreeDstoolcommand
+                                  myProcess.StartInfo.FileName = tool
                                   myProcess.StartInfo.Arguments = command
                                   myProcess.StartInfo.UseShellExecute = False
                                   myProcess.StartInfo.RedirectStandardError = True
-                                  Dim n As String = ""
+                                  Dim errors As String = ""
                                   myProcess.Start()
                                   Try
                                       ' All of stderr is read before WaitForExit so makerom cannot
                                       ' stall on a full pipe. Splitting on LF and joining the
                                       ' pieces drops the line breaks.
                                       For Each s In myProcess.StandardError.ReadToEnd().Split(vbLf)
-                                          n += s
+                                          errors += s
                                       Next
                                   Catch ex As Exception
 
@@ -429,7 +429,7 @@ Partial Public Class MileTra
                                   myProcess.WaitForExit()
                                   ' The task runs off the UI thread, so the form is told the
                                   ' result through Invoke.
-                                  EndJob(n, "Cia rebuilt!")
+                                  EndJob(errors, "Cia rebuilt!")
                               End Sub)
 
         task1.Start()
@@ -453,13 +453,13 @@ Partial Public Class MileTra
 
     Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         If CiaR.SelectedIndex > 0 Then
-            Dim ss2 = CiaR.SelectedIndex - 1
+            Dim target = CiaR.SelectedIndex - 1
             ' The copy goes one slot up, which pushes the original down one place, two below the
             ' copy. For example, [a,b,c] with c selected becomes [a,c,b,c] before the original at
             ' the end is removed.
-            CiaR.Items.Insert(ss2, CiaR.SelectedItem)
-            CiaR.Items.RemoveAt(ss2 + 2)
-            CiaR.SelectedIndex = ss2
+            CiaR.Items.Insert(target, CiaR.SelectedItem)
+            CiaR.Items.RemoveAt(target + 2)
+            CiaR.SelectedIndex = target
         End If
         RebuildIndex()
     End Sub
@@ -471,10 +471,10 @@ Partial Public Class MileTra
             ' The copy goes two slots down so it lands after the next item. For example, [a,b,c]
             ' with a selected becomes [a,b,a,c], then removing the original at 0 gives [b,a,c]
             ' with the selection at 1.
-            Dim ss = CiaR.SelectedIndex + 2
-            CiaR.Items.Insert(ss, CiaR.SelectedItem)
+            Dim target = CiaR.SelectedIndex + 2
+            CiaR.Items.Insert(target, CiaR.SelectedItem)
             CiaR.Items.RemoveAt(CiaR.SelectedIndex)
-            CiaR.SelectedIndex = ss - 1
+            CiaR.SelectedIndex = target - 1
         End If
         RebuildIndex()
     End Sub

@@ -324,7 +324,7 @@ Partial Public Class MileTra
 
     Private Sub Button41_Click(sender As Object, e As EventArgs) Handles Button41.Click
         Dim tool3ds As String
-        Dim fullfile As String = ""
+        Dim folder As String = ""
         If UseExternalPathNCCH = True Then
             tool3ds = Application.StartupPath & "\" & "3dstool.exe"
         Else
@@ -333,10 +333,10 @@ Partial Public Class MileTra
         If MsgBox("This will decompress code.bin from a code.bin file.", MsgBoxStyle.Information + MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
 
             If OpenDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                fullfile = My.Computer.FileSystem.GetFileInfo(OpenDialog.FileName).DirectoryName
+                folder = My.Computer.FileSystem.GetFileInfo(OpenDialog.FileName).DirectoryName
                 ' -zf with blz compresses. The output is always named code.bin in the selected
                 ' file's folder, whatever the input is called.
-                Shell(tool3ds + " -zf " + """" + OpenDialog.FileName + """" + " --compress-type blz --compress-out " + """" + fullfile & "\code.bin" + """", AppWinStyle.MinimizedFocus)
+                Shell(tool3ds + " -zf " + """" + OpenDialog.FileName + """" + " --compress-type blz --compress-out " + """" + folder & "\code.bin" + """", AppWinStyle.MinimizedFocus)
                 MsgBox("code.bin recompressed in same folder as original file.")
             End If
         End If
@@ -344,7 +344,7 @@ Partial Public Class MileTra
 
     Private Sub Button47_Click(sender As Object, e As EventArgs) Handles Button47.Click
         Dim tool3ds As String
-        Dim fullfile As String = ""
+        Dim folder As String = ""
         If UseExternalPathNCCH = True Then
             tool3ds = Application.StartupPath & "\" & "3dstool.exe"
         Else
@@ -353,9 +353,9 @@ Partial Public Class MileTra
         If MsgBox("This will decompress logo.bcma from a logo.bcma.lz file.", MsgBoxStyle.Information + MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
 
             If OpenDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                fullfile = My.Computer.FileSystem.GetFileInfo(OpenDialog.FileName).DirectoryName
+                folder = My.Computer.FileSystem.GetFileInfo(OpenDialog.FileName).DirectoryName
                 ' -uf with lzex decompresses. The output is always logo.bcma beside the input.
-                Shell(tool3ds + " -uf " + """" + OpenDialog.FileName + """" + " --compress-type lzex --compress-out " + """" + fullfile & "\logo.bcma" + """", AppWinStyle.MinimizedFocus)
+                Shell(tool3ds + " -uf " + """" + OpenDialog.FileName + """" + " --compress-type lzex --compress-out " + """" + folder & "\logo.bcma" + """", AppWinStyle.MinimizedFocus)
                 MsgBox("logo.bcma.lz decompressed in same folder as original file.")
             End If
         End If
@@ -363,7 +363,7 @@ Partial Public Class MileTra
 
     Private Sub Button46_Click(sender As Object, e As EventArgs) Handles Button46.Click
         Dim tool3ds As String
-        Dim fullfile As String = ""
+        Dim folder As String = ""
         If UseExternalPathNCCH = True Then
             tool3ds = Application.StartupPath & "\" & "3dstool.exe"
         Else
@@ -372,9 +372,9 @@ Partial Public Class MileTra
         If MsgBox("This will recompress logo.bcma.lz from a logo.bcma file.", MsgBoxStyle.Information + MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
 
             If OpenDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                fullfile = My.Computer.FileSystem.GetFileInfo(OpenDialog.FileName).DirectoryName
+                folder = My.Computer.FileSystem.GetFileInfo(OpenDialog.FileName).DirectoryName
                 ' -zf with lzex compresses. The output is always logo.bcma.lz beside the input.
-                Shell(tool3ds + " -zf " + """" + OpenDialog.FileName + """" + " --compress-type lzex --compress-out " + """" + fullfile & "\logo.bcma.lz" + """", AppWinStyle.MinimizedFocus)
+                Shell(tool3ds + " -zf " + """" + OpenDialog.FileName + """" + " --compress-type lzex --compress-out " + """" + folder & "\logo.bcma.lz" + """", AppWinStyle.MinimizedFocus)
                 MsgBox("logo.bcma recompressed in same folder as original file.")
             End If
         End If
@@ -453,7 +453,7 @@ Partial Public Class MileTra
     End Sub
     Sub extractnca()
 
-        Dim extractfile2 As FileInfo
+        Dim extractfile As FileInfo
         If String.IsNullOrEmpty(TextBox26.Text) Then
             MsgBox("Path cannot be empty!", vbExclamation)
             Exit Sub
@@ -471,7 +471,7 @@ Partial Public Class MileTra
         Me.Enabled = False
 
         Try
-            extractfile2 = My.Computer.FileSystem.GetFileInfo(TextBox26.Text)
+            extractfile = My.Computer.FileSystem.GetFileInfo(TextBox26.Text)
         Catch ex As Exception
             MsgBox("Invaild file.", vbCritical)
             Me.Enabled = True
@@ -479,7 +479,7 @@ Partial Public Class MileTra
         End Try
 
         command = ""
-        Dim folder = extractfile2.DirectoryName
+        Dim folder = extractfile.DirectoryName
         If Not String.IsNullOrEmpty(TextBox29.Text) Then
             command = "--titlekey " + """" + TextBox29.Text + """"
         End If

@@ -58,28 +58,28 @@ Partial Public Class MileTra
             Else
                 LogWindow.Hide()
             End If
-            Dim apps As String
+            Dim tool As String
             ' These untyped fields hold Nothing until set, and Nothing compared with True is
             ' False, so by default the copy of hactool under UserAppDataPath is run.
             If UseExternalPathNSP = True Then
-                apps = Application.StartupPath & "\hactool.exe"
+                tool = Application.StartupPath & "\hactool.exe"
             Else
-                apps = Application.UserAppDataPath & "\hactool.exe"
+                tool = Application.UserAppDataPath & "\hactool.exe"
             End If
             ' The tool runs on a worker task so the window keeps painting; every exit path of the
             ' task either re-enables the form or closes the application.
             Dim T As Task
             T = New Task(Sub()
-                             Dim proc1 As New Process
-                             proc1.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-                             proc1.StartInfo.FileName = apps
-                             proc1.StartInfo.Arguments = command
-                             proc1.StartInfo.UseShellExecute = False
-                             proc1.StartInfo.RedirectStandardOutput = True
-                             proc1.StartInfo.RedirectStandardError = True
-                             proc1.StartInfo.CreateNoWindow = True
+                             Dim proc As New Process
+                             proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                             proc.StartInfo.FileName = tool
+                             proc.StartInfo.Arguments = command
+                             proc.StartInfo.UseShellExecute = False
+                             proc.StartInfo.RedirectStandardOutput = True
+                             proc.StartInfo.RedirectStandardError = True
+                             proc.StartInfo.CreateNoWindow = True
                              Try
-                                 proc1.Start()
+                                 proc.Start()
                              Catch ex As Exception
                                  ' The match is on the exact message text; any other wording falls
                                  ' to the branch that closes the application.
@@ -101,7 +101,7 @@ Partial Public Class MileTra
                                  ' Standard output is read to the end before waiting for exit, so
                                  ' the tool never blocks on a full output pipe. Splitting on line
                                  ' feed alone leaves a carriage return at the end of each line.
-                                 For Each line As String In proc1.StandardOutput.ReadToEnd.Split(vbLf)
+                                 For Each line As String In proc.StandardOutput.ReadToEnd.Split(vbLf)
                                      Invoke(Sub() LogWindow.LogAdd(line & NewLine))
                                      ' Either of these markers in the output is reported to the
                                      ' user as "Not a switch file."
@@ -124,7 +124,7 @@ Partial Public Class MileTra
                                  Invoke(Sub() LogWindow.Clear())
                              End If
                              Try
-                                 proc1.WaitForExit()
+                                 proc.WaitForExit()
                              Catch ex As Exception
                                  Invoke(Sub()
                                             MsgBox("The app was not supposed to do this! Send this error to Alnefen: " & ex.Message & ex.StackTrace, MsgBoxStyle.Critical)
@@ -258,24 +258,24 @@ Partial Public Class MileTra
                 LogWindow.Clear()
                 Me.Enabled = False
                 LogWindow.Show()
-                Dim apps As String
+                Dim tool As String
                 If UseExternalPathNSP = True Then
-                    apps = Application.StartupPath & "\hactool.exe"
+                    tool = Application.StartupPath & "\hactool.exe"
                 Else
-                    apps = Application.UserAppDataPath & "\hactool.exe"
+                    tool = Application.UserAppDataPath & "\hactool.exe"
                 End If
                 ' This run is synchronous on the UI thread, which stays blocked until the tool
                 ' exits.
-                Dim proc2 As New Process
-                proc2.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-                proc2.StartInfo.FileName = apps
-                proc2.StartInfo.Arguments = command
-                proc2.StartInfo.UseShellExecute = False
-                proc2.StartInfo.RedirectStandardOutput = True
-                proc2.StartInfo.RedirectStandardError = True
-                proc2.StartInfo.CreateNoWindow = True
+                Dim proc As New Process
+                proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                proc.StartInfo.FileName = tool
+                proc.StartInfo.Arguments = command
+                proc.StartInfo.UseShellExecute = False
+                proc.StartInfo.RedirectStandardOutput = True
+                proc.StartInfo.RedirectStandardError = True
+                proc.StartInfo.CreateNoWindow = True
                 Try
-                    proc2.Start()
+                    proc.Start()
                 Catch ex As Exception
                     If (ex.Message = "The directory name is invalid") Then
                         MsgBox("Error: " & ex.Message, MsgBoxStyle.Critical)
@@ -288,10 +288,10 @@ Partial Public Class MileTra
                 End Try
                 ' Standard error is drained alongside and logged after standard output, so
                 ' neither pipe can fill while the other is read.
-                Dim errorRead = proc2.StandardError.ReadToEndAsync()
+                Dim errorRead = proc.StandardError.ReadToEndAsync()
                 Dim Errors As String = ""
                 Try
-                    For Each line As String In (proc2.StandardOutput.ReadToEnd & errorRead.Result).Split(vbLf)
+                    For Each line As String In (proc.StandardOutput.ReadToEnd & errorRead.Result).Split(vbLf)
                         LogWindow.LogAdd(line & NewLine)
                         If line.Contains("hactool (c) SciresM.") Then
                             Errors = "Not a switch file."
@@ -309,13 +309,13 @@ Partial Public Class MileTra
                     LogWindow.Clear()
                 End If
                 Try
-                    proc2.WaitForExit()
+                    proc.WaitForExit()
                 Catch ex As Exception
                     MsgBox("The app was not supposed to do this! Send this error to Alnefen: " & ex.Message & ex.StackTrace, MsgBoxStyle.Critical)
                     System.Windows.Forms.Application.Exit()
                     Return
                 End Try
-                proc2.Dispose()
+                proc.Dispose()
                 If Not String.IsNullOrEmpty(Errors) Then
                     LogWindow.Clear()
                     MsgBox(Errors, MsgBoxStyle.Critical)
@@ -413,22 +413,22 @@ Partial Public Class MileTra
         Else
             LogWindow.Hide()
         End If
-        Dim apps As String
+        Dim tool As String
         If UseExternalPathNSP = True Then
-            apps = Application.StartupPath & "\hactool.exe"
+            tool = Application.StartupPath & "\hactool.exe"
         Else
-            apps = Application.UserAppDataPath & "\hactool.exe"
+            tool = Application.UserAppDataPath & "\hactool.exe"
         End If
-        Dim proc2 As New Process
-        proc2.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-        proc2.StartInfo.FileName = apps
-        proc2.StartInfo.Arguments = command
-        proc2.StartInfo.UseShellExecute = False
-        proc2.StartInfo.RedirectStandardOutput = True
-        proc2.StartInfo.RedirectStandardError = True
-        proc2.StartInfo.CreateNoWindow = True
+        Dim proc As New Process
+        proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+        proc.StartInfo.FileName = tool
+        proc.StartInfo.Arguments = command
+        proc.StartInfo.UseShellExecute = False
+        proc.StartInfo.RedirectStandardOutput = True
+        proc.StartInfo.RedirectStandardError = True
+        proc.StartInfo.CreateNoWindow = True
         Try
-            proc2.Start()
+            proc.Start()
         Catch ex As Exception
             If (ex.Message = "The directory name is invalid") Then
                 MsgBox("Error: " & ex.Message, MsgBoxStyle.Critical)
@@ -441,10 +441,10 @@ Partial Public Class MileTra
         End Try
         ' Standard error is drained alongside and logged after standard output, so neither pipe
         ' can fill while the other is read.
-        Dim errorRead = proc2.StandardError.ReadToEndAsync()
+        Dim errorRead = proc.StandardError.ReadToEndAsync()
         Dim Errors As String = ""
         Try
-            For Each line As String In (proc2.StandardOutput.ReadToEnd & errorRead.Result).Split(vbLf)
+            For Each line As String In (proc.StandardOutput.ReadToEnd & errorRead.Result).Split(vbLf)
                 LogWindow.LogAdd(line & NewLine)
                 If line.Contains("hactool (c) SciresM.") Then
                     Errors = "Not a switch file."
@@ -468,13 +468,13 @@ Partial Public Class MileTra
             LogWindow.Clear()
         End If
         Try
-            proc2.WaitForExit()
+            proc.WaitForExit()
         Catch ex As Exception
             MsgBox("The app was not supposed to do this! Send this error to Alnefen: " & ex.Message & ex.StackTrace, MsgBoxStyle.Critical)
             System.Windows.Forms.Application.Exit()
             Return
         End Try
-        proc2.Dispose()
+        proc.Dispose()
         ' Success is judged only from the output text; when no marker was seen the extraction is
         ' reported as successful.
         If Not String.IsNullOrEmpty(Errors) Then
@@ -533,20 +533,20 @@ Partial Public Class MileTra
         If MsgBox("This will convert a NSP To a XCI.", MsgBoxStyle.OkCancel + MsgBoxStyle.Information) = MsgBoxResult.Ok Then
             If (OpenDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
                 If (SaveDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
-                    Dim firstfilename As String = OpenDialog.FileName
-                    Dim SecondFilename As String = SaveDialog.FileName
+                    Dim nspfile As String = OpenDialog.FileName
+                    Dim xcifile As String = SaveDialog.FileName
                     ' Same trailing-backslash trim as on the extract path, for the same quoting
                     ' reason.
-                    If firstfilename.EndsWith("\") Then
-                        firstfilename = firstfilename.TrimEnd("\")
+                    If nspfile.EndsWith("\") Then
+                        nspfile = nspfile.TrimEnd("\")
                     End If
                     ' The .xci ending is added when missing, e.g. "game" becomes "game.xci".
-                    If Not SecondFilename.EndsWith(".xci") Then
-                        SecondFilename = SecondFilename & ".xci"
+                    If Not xcifile.EndsWith(".xci") Then
+                        xcifile = xcifile & ".xci"
                     End If
                     Dim filepath As System.IO.FileInfo
                     Try
-                        filepath = My.Computer.FileSystem.GetFileInfo(firstfilename)
+                        filepath = My.Computer.FileSystem.GetFileInfo(nspfile)
                     Catch ex As Exception
                         Invoke(Sub()
                                    MsgBox("Invaild location.", MsgBoxStyle.Critical)
@@ -557,11 +557,11 @@ Partial Public Class MileTra
                     Me.Enabled = False
                     ' hactool is taken from beside the program when it was found there, as on the
                     ' extract paths; hacbuild always comes from UserAppDataPath.
-                    Dim apps As String = If(UseExternalPathNSP = True, Application.StartupPath, Application.UserAppDataPath) & "\hactool.exe"
+                    Dim tool As String = If(UseExternalPathNSP = True, Application.StartupPath, Application.UserAppDataPath) & "\hactool.exe"
                     ' The package is first extracted into a grtguitmp folder beside it, e.g.
                     ' C:\games\a.nsp unpacks into C:\games\grtguitmp.
                     command = "-x --intype=pfs0 --outdir=" & """" & filepath.DirectoryName & "\grtguitmp" & """"
-                    command = command & " " & """" & firstfilename & """"
+                    command = command & " " & """" & nspfile & """"
                     If (Logoutputmswitch.Checked = True) Then
                         LogWindow.Show()
                     Else
@@ -569,16 +569,16 @@ Partial Public Class MileTra
                     End If
                     Dim T As Task
                     T = New Task(Sub()
-                                     Dim proc1 As New Process
-                                     proc1.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-                                     proc1.StartInfo.FileName = apps
-                                     proc1.StartInfo.Arguments = command
-                                     proc1.StartInfo.UseShellExecute = False
-                                     proc1.StartInfo.RedirectStandardOutput = True
-                                     proc1.StartInfo.RedirectStandardError = True
-                                     proc1.StartInfo.CreateNoWindow = True
+                                     Dim proc As New Process
+                                     proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                                     proc.StartInfo.FileName = tool
+                                     proc.StartInfo.Arguments = command
+                                     proc.StartInfo.UseShellExecute = False
+                                     proc.StartInfo.RedirectStandardOutput = True
+                                     proc.StartInfo.RedirectStandardError = True
+                                     proc.StartInfo.CreateNoWindow = True
                                      Try
-                                         proc1.Start()
+                                         proc.Start()
                                      Catch ex As Exception
                                          Invoke(Sub()
                                                     If (ex.Message = "The directory name is invalid") Then
@@ -592,13 +592,13 @@ Partial Public Class MileTra
                                          Return
                                      End Try
                                      Try
-                                         For Each line As String In proc1.StandardOutput.ReadToEnd.Split(vbLf)
+                                         For Each line As String In proc.StandardOutput.ReadToEnd.Split(vbLf)
                                              Invoke(Sub() LogWindow.LogAdd(line & NewLine))
                                          Next
                                      Catch
                                      End Try
                                      Try
-                                         proc1.WaitForExit()
+                                         proc.WaitForExit()
                                      Catch ex As Exception
                                          Invoke(Sub()
                                                     MsgBox("The app was not supposed to do this! Send this error to Alnefen: " & ex.Message & ex.StackTrace, MsgBoxStyle.Critical)
@@ -611,9 +611,9 @@ Partial Public Class MileTra
                                      ' trailing backslash, which would escape its closing quote. The
                                      ' folder is removed before the result is shown, so that each
                                      ' conversion starts from an empty one.
-                                     Dim errors As String = ToolErrors(Application.UserAppDataPath & "\hacbuild.exe", "-p" & """" & filepath.DirectoryName & "\grtguitmp" & """" & " -o" & """" & SecondFilename & """", "", Nothing)
+                                     Dim errors As String = ToolErrors(Application.UserAppDataPath & "\hacbuild.exe", "-p" & """" & filepath.DirectoryName & "\grtguitmp" & """" & " -o" & """" & xcifile & """", "", Nothing)
                                      If Directory.Exists(filepath.DirectoryName & "\grtguitmp") Then Directory.Delete(filepath.DirectoryName & "\grtguitmp", True)
-                                     EndJob(errors, "Converted the NSP to " & SecondFilename)
+                                     EndJob(errors, "Converted the NSP to " & xcifile)
                                  End Sub)
                     T.Start()
                 End If
