@@ -39,7 +39,7 @@ Partial Public Class MileTra
     ''' Only checking a box switches panels. Setting the other box to False fires its handler, which
     ''' does nothing because it acts only on True, so the two never loop.
     ''' </summary>
-    Private Sub CheckBox1_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RebuildCB.CheckedChanged
+    Private Sub RebuildCB_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RebuildCB.CheckedChanged
         If RebuildCB.Checked = True Then
             ExtractCB.Checked = False
             RebuildC.Visible = True
@@ -47,7 +47,7 @@ Partial Public Class MileTra
         End If
     End Sub
 
-    Private Sub CheckBox2_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles ExtractCB.CheckedChanged
+    Private Sub ExtractCB_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles ExtractCB.CheckedChanged
         If ExtractCB.Checked = True Then
             RebuildCB.Checked = False
             RebuildC.Visible = False
@@ -149,7 +149,7 @@ Partial Public Class MileTra
     ''' The path field and browse button are usable only while the option is checked, matching
     ''' whether --certs is added.
     ''' </summary>
-    Private Sub CheckBox1_CheckedChanged_1(sender As System.Object, e As System.EventArgs) Handles certchain.CheckedChanged
+    Private Sub certchain_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles certchain.CheckedChanged
         If certchain.Checked = True Then
             TextBox14.Enabled = True
             Button20.Enabled = True

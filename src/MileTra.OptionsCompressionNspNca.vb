@@ -281,7 +281,7 @@ Partial Public Class MileTra
 
     End Sub
 
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Delay.Tick
+    Private Sub Delay_Tick(sender As Object, e As EventArgs) Handles Delay.Tick
         ' The first tick only sets firstload and skips Reload; every later tick reloads. The timer
         ' turns itself off, so it fires once per enabling.
         If Not String.IsNullOrEmpty(firstload) Then

@@ -2,7 +2,6 @@
 Partial Public Class MileTra
     Inherits System.Windows.Forms.Form
 
-    ' This page of MileTra contains all of the variables
     Dim command As String
     ''' <summary>
     ''' The progress bars' maximums before a job adjusts them, and the tool paths that the NCCH
