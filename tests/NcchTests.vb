@@ -156,6 +156,9 @@ Public Class NcchTests
             File.WriteAllText(Path.Combine(other, "romfs2", "other.txt"), "other")
             ui.Type(f.TextBox5, "")
             ui.Type(f.TextBox5, work)
+            ' The first tick after the start only passes over the boxes' designer text; a user
+            ' browses after it.
+            ui.WaitFor(Function() Not f.Delay.Enabled)
             ui.Answer(Path.Combine(other, "exefs2"), Path.Combine(other, "romfs2"))
             ui.Click(f.Button6)
             ui.Click(f.Button7)
